@@ -1,0 +1,153 @@
+Imports System.IO
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program as its user does: Sub Main on a UI thread of its own, in the program's folder,
+''' with LIN box stand-ins on pseudo-terminals. A script steps along on a timer inside the
+''' program's own event loop: each Yield waits until its condition holds. Message boxes are
+''' answered and recorded, and the save dialog is given LogFile. When the script ends, the thread
+''' is aborted, since the program's loop only ends in End, which would end the test run too.
+''' </summary>
+Friend Class Session
+    Implements IDisposable
+
+    Public Shared ReadOnly Folder As String = Path.GetDirectoryName(GetType(MainModLINRS232).Assembly.Location)
+    Public ReadOnly Messages As New List(Of String)
+    Public Answer As DialogResult = DialogResult.Yes
+    Public LogFile As String
+    Private ReadOnly boxes As New Dictionary(Of String, Process)
+    Private failure As Exception
+    Private lastLines As List(Of String)
+    Private ReadOnly finished As New ManualResetEvent(False)
+
+    Public Sub New(ByVal config As String, ByVal messageFile As String, ByVal ParamArray ports() As String)
+        Environment.CurrentDirectory = Folder
+        For Each f In {"LIN.CFG", "LIN.MSG", "LIN.TMP"}
+            File.Delete(Path.Combine(Folder, f))
+        Next
+        If config IsNot Nothing Then File.WriteAllText(Path.Combine(Folder, "LIN.CFG"), config.Replace(" ", vbCrLf) & vbCrLf)
+        If messageFile IsNot Nothing Then File.WriteAllText(Path.Combine(Folder, "LIN.MSG"), messageFile)
+        For Each port In ports
+            StartBox(port)
+        Next
+    End Sub
+
+    ''' <summary>LIN.CFG as SaveData writes it, one value a line: node, message, baud, flags, ports, flags, interval.</summary>
+    Public Shared Function Config(ByVal ParamArray ports() As Integer) As String
+        Return "1 1 9600 0 0 0 0 " & ports.Length & " " & String.Join(" ", ports) & " 0 0 1 0 0 0 100"
+    End Function
+
+    Public Shared ReadOnly Property Top As fTop
+        Get
+            Return Global.LINRS232MessageCenter.My.MyProject.Forms.fTop
+        End Get
+    End Property
+
+    ''' <summary>The terminal window's lines, each without its time stamp.</summary>
+    Public Shared Function Lines() As List(Of String)
+        Return Top.tTerminalWindow.Lines.Where(Function(l) l.Length > 9).Select(Function(l) l.Substring(9)).ToList()
+    End Function
+
+    Public Shared Function Shows(ByVal ParamArray texts() As String) As Func(Of Boolean)
+        Return Function() texts.All(Function(t) Lines().Contains(t))
+    End Function
+
+    ''' <summary>The main window is up and the start's settings pass has been acknowledged.</summary>
+    Public Shared Function Started() As Boolean
+        Return Top.Visible AndAlso (Number_of_Ports = 0 OrElse Lines().Contains("COM" & PortNum(Number_of_Ports - 1) & ": RX: Ack Set Fast Reepeat Interval"))
+    End Function
+
+    Public Sub StartBox(ByVal port As String)
+        Dim stubs = Folder
+        Do Until File.Exists(Path.Combine(stubs, "stubs", "linbox.py"))
+            stubs = Path.GetDirectoryName(stubs)
+        Loop
+        Dim box = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(stubs, "stubs", "linbox.py") & """ " & port) With {.UseShellExecute = False, .WorkingDirectory = Folder, .RedirectStandardOutput = True})
+        box.StandardOutput.ReadLine()
+        boxes(port) = box
+    End Sub
+
+    Public Sub EndBox(ByVal port As String)
+        ' Ended as its user ends it (SIGTERM), so that it takes its COMn link away.
+        Process.Start("kill", CStr(boxes(port).Id)).WaitForExit()
+        boxes(port).WaitForExit()
+        boxes.Remove(port)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the program and runs the script in its event loop, within the time given. The script
+    ''' runs on the program's thread, where its forms are; its asserts end the run with a failure.
+    ''' </summary>
+    Public Sub Run(ByVal script As Func(Of IEnumerable(Of Func(Of Boolean))), Optional ByVal seconds As Integer = 60)
+        Dim ui As New Thread(Sub() RunProgram(script, seconds)) With {.IsBackground = True}
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        finished.WaitOne()
+        If failure IsNot Nothing Then Throw New Exception("Script failed; terminal: " & String.Join(" | ", lastLines), failure)
+    End Sub
+
+    Private Sub RunProgram(ByVal script As Func(Of IEnumerable(Of Func(Of Boolean))), ByVal seconds As Integer)
+        Dim steps = script().GetEnumerator()
+        Dim waitFor As Func(Of Boolean) = AddressOf Started
+        Dim busy As Boolean
+        Dim deadline = DateTime.Now.AddSeconds(seconds)
+        Dim ticker As New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
+        AddHandler ticker.Tick,
+            Sub()
+                AnswerDialogs()
+                If busy Then Return
+                busy = True
+                Try
+                    If DateTime.Now > deadline Then Throw New TimeoutException("Timed out")
+                    If waitFor() Then
+                        If steps.MoveNext() Then waitFor = steps.Current Else Finish()
+                    End If
+                Catch ex As Exception
+                    failure = ex
+                    Finish()
+                End Try
+                busy = False
+            End Sub
+        ' Run as an exe, the program is the entry assembly, whose folder My.Application.Info names.
+        Dim app = Global.LINRS232MessageCenter.My.MyProject.Application
+        GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(app, New ApplicationServices.AssemblyInfo(GetType(MainModLINRS232).Assembly))
+        MainModLINRS232.Main()
+    End Sub
+
+    ''' <summary>
+    ''' The program's own loop ends only in End, which would end the test run too: so its ports are
+    ''' closed, its windows hidden, and its thread is left waiting for good.
+    ''' </summary>
+    Private Sub Finish()
+        lastLines = Lines()
+        For i As Short = 0 To 15
+            GetPort(i).Close()
+        Next
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            f.Hide()
+        Next
+        finished.Set()
+        Thread.Sleep(Timeout.Infinite)
+    End Sub
+
+    Private Sub AnswerDialogs()
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                Dim buttons = CType(f.GetType().GetField("buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Button())
+                Dim chosen = buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso b.DialogResult = Answer)
+                If chosen Is Nothing Then chosen = buttons.First(Function(b) b IsNot Nothing)
+                f.DialogResult = chosen.DialogResult
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each port In boxes.Keys.ToList()
+            EndBox(port)
+        Next
+    End Sub
+End Class
