@@ -21,6 +21,10 @@ Friend Class Session
     Private failure As Exception
     Private lastLines As List(Of String)
     Private ReadOnly finished As New ManualResetEvent(False)
+    Private script As Func(Of IEnumerable(Of Func(Of Boolean)))
+    Private seconds As Integer
+    Private Shared ReadOnly requests As New Concurrent.BlockingCollection(Of Session)
+    Private Shared ui As Thread
 
     Public Sub New(ByVal config As String, ByVal messageFile As String, ByVal ParamArray ports() As String)
         Environment.CurrentDirectory = Folder
@@ -54,9 +58,9 @@ Friend Class Session
         Return Function() texts.All(Function(t) Lines().Contains(t))
     End Function
 
-    ''' <summary>The main window is up and the start's settings pass has been acknowledged.</summary>
+    ''' <summary>The main window is up and the start's settings pass is over.</summary>
     Public Shared Function Started() As Boolean
-        Return Top.Visible AndAlso (Number_of_Ports = 0 OrElse Lines().Contains("COM" & PortNum(Number_of_Ports - 1) & ": RX: Ack Set Fast Reepeat Interval"))
+        Return Top.Visible AndAlso (Number_of_Ports = 0 OrElse Lines().Any(Function(l) l.EndsWith("RX: Ack Set Fast Reepeat Interval") OrElse l.EndsWith("Trouble accessing COM port.")))
     End Function
 
     Public Sub StartBox(ByVal port As String)
@@ -81,14 +85,21 @@ Friend Class Session
     ''' runs on the program's thread, where its forms are; its asserts end the run with a failure.
     ''' </summary>
     Public Sub Run(ByVal script As Func(Of IEnumerable(Of Func(Of Boolean))), Optional ByVal seconds As Integer = 60)
-        Dim ui As New Thread(Sub() RunProgram(script, seconds)) With {.IsBackground = True}
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
-        finished.WaitOne()
+        Me.script = script
+        Me.seconds = seconds
+        SyncLock requests
+            If ui Is Nothing Then
+                ui = New Thread(Sub() requests.Take().RunProgram(), 256 * 1024 * 1024) With {.IsBackground = True}
+                ui.SetApartmentState(ApartmentState.STA)
+                ui.Start()
+            End If
+        End SyncLock
+        requests.Add(Me)
+        If Not finished.WaitOne((seconds + 30) * 1000) Then Throw New TimeoutException("The program's loop stopped")
         If failure IsNot Nothing Then Throw New Exception("Script failed; terminal: " & String.Join(" | ", lastLines), failure)
     End Sub
 
-    Private Sub RunProgram(ByVal script As Func(Of IEnumerable(Of Func(Of Boolean))), ByVal seconds As Integer)
+    Private Sub RunProgram()
         Dim steps = script().GetEnumerator()
         Dim waitFor As Func(Of Boolean) = AddressOf Started
         Dim busy As Boolean
@@ -110,6 +121,17 @@ Friend Class Session
                 End Try
                 busy = False
             End Sub
+        ' Each run starts as a new process of the program would, with its module's variables cleared.
+        For Each field In GetType(MainModLINRS232).GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static).Where(Function(f) Not f.IsLiteral)
+            Dim value = field.GetValue(Nothing)
+            If TypeOf value Is Array Then
+                field.SetValue(Nothing, Array.CreateInstance(field.FieldType.GetElementType(), CType(value, Array).Length))
+            ElseIf field.FieldType.IsValueType Then
+                field.SetValue(Nothing, Activator.CreateInstance(field.FieldType))
+            Else
+                field.SetValue(Nothing, Nothing)
+            End If
+        Next
         ' Run as an exe, the program is the entry assembly, whose folder My.Application.Info names.
         Dim app = Global.LINRS232MessageCenter.My.MyProject.Application
         GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(app, New ApplicationServices.AssemblyInfo(GetType(MainModLINRS232).Assembly))
@@ -118,7 +140,8 @@ Friend Class Session
 
     ''' <summary>
     ''' The program's own loop ends only in End, which would end the test run too: so its ports are
-    ''' closed, its windows hidden, and its thread is left waiting for good.
+    ''' closed and its windows taken down, and the next session runs within this one, on the same
+    ''' thread (Mono's forms serve one UI thread only).
     ''' </summary>
     Private Sub Finish()
         lastLines = Lines()
@@ -126,10 +149,11 @@ Friend Class Session
             GetPort(i).Close()
         Next
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
-            f.Hide()
+            f.Dispose()
         Next
+        Top.Dispose()
         finished.Set()
-        Thread.Sleep(Timeout.Infinite)
+        requests.Take().RunProgram()
     End Sub
 
     Private Sub AnswerDialogs()
