@@ -21,6 +21,7 @@ Friend Class Session
     Private failure As Exception
     Private lastLines As List(Of String)
     Private ReadOnly finished As New ManualResetEvent(False)
+    Private ticker, answerer As System.Windows.Forms.Timer
     Private script As Func(Of IEnumerable(Of Func(Of Boolean)))
     Private seconds As Integer
     Private Shared ReadOnly requests As New Concurrent.BlockingCollection(Of Session)
@@ -39,8 +40,10 @@ Friend Class Session
     End Sub
 
     ''' <summary>LIN.CFG as SaveData writes it, one value a line: node, message, baud, flags, ports, flags, interval.</summary>
-    Public Shared Function Config(ByVal ParamArray ports() As Integer) As String
-        Return "1 1 9600 0 0 0 0 " & ports.Length & " " & String.Join(" ", ports) & " 0 0 1 0 0 0 100"
+    Public Shared Function Config(ByVal ports As Integer(), Optional ByVal message As Integer = 1, Optional ByVal badChecksum As Integer = 0,
+                                  Optional ByVal noResponse As Integer = 0, Optional ByVal repeat2 As Integer = 0, Optional ByVal mismatch As Integer = 0,
+                                  Optional ByVal recvError As Integer = 0, Optional ByVal wakeups As Integer = 1, Optional ByVal lin20 As Integer = 0) As String
+        Return String.Join(" ", {1, message, 9600, badChecksum, 0, noResponse, repeat2, ports.Length}.Concat(ports).Concat({mismatch, recvError, wakeups, lin20, 0, 0, 100}))
     End Function
 
     Public Shared ReadOnly Property Top As fTop
@@ -52,6 +55,10 @@ Friend Class Session
     ''' <summary>The terminal window's lines, each without its time stamp.</summary>
     Public Shared Function Lines() As List(Of String)
         Return Top.tTerminalWindow.Lines.Where(Function(l) l.Length > 9).Select(Function(l) l.Substring(9)).ToList()
+    End Function
+
+    Public Shared Function Count(ByVal text As String) As Integer
+        Return Lines().Where(Function(l) l = text).Count()
     End Function
 
     Public Shared Function Shows(ByVal ParamArray texts() As String) As Func(Of Boolean)
@@ -104,10 +111,12 @@ Friend Class Session
         Dim waitFor As Func(Of Boolean) = AddressOf Started
         Dim busy As Boolean
         Dim deadline = DateTime.Now.AddSeconds(seconds)
-        Dim ticker As New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
+        ' Dialogs are answered on a timer of their own: a timer doesn't tick while its handler runs.
+        answerer = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
+        AddHandler answerer.Tick, Sub() AnswerDialogs()
+        ticker = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
         AddHandler ticker.Tick,
             Sub()
-                AnswerDialogs()
                 If busy Then Return
                 busy = True
                 Try
@@ -144,6 +153,8 @@ Friend Class Session
     ''' thread (Mono's forms serve one UI thread only).
     ''' </summary>
     Private Sub Finish()
+        ticker.Dispose()
+        answerer.Dispose()
         lastLines = Lines()
         For i As Short = 0 To 15
             GetPort(i).Close()
@@ -156,11 +167,18 @@ Friend Class Session
         requests.Take().RunProgram()
     End Sub
 
+    Private Const Hidden = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
     Private Sub AnswerDialogs()
+        Dim dialog = CType(GetType(CommonDialog).GetField("form", Hidden).GetValue(Top.CDSave), Form)
+        If LogFile IsNot Nothing AndAlso dialog IsNot Nothing AndAlso dialog.Visible Then
+            CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(Top.CDSave), ComboBox).Text = LogFile
+            CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(Top.CDSave), Button).PerformClick()
+        End If
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name = "MessageBoxForm" Then
-                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                Dim buttons = CType(f.GetType().GetField("buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Button())
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Hidden).GetValue(f)))
+                Dim buttons = CType(f.GetType().GetField("buttons", Hidden).GetValue(f), Button())
                 Dim chosen = buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso b.DialogResult = Answer)
                 If chosen Is Nothing Then chosen = buttons.First(Function(b) b IsNot Nothing)
                 f.DialogResult = chosen.DialogResult

@@ -4,7 +4,7 @@ Imports System.Threading
 Public Class StartTests
     <Fact>
     Public Sub StartQueriesTheBoxAndSendsTheSettings()
-        Using s As New Session(Session.Config(3), Nothing, "COM3")
+        Using s As New Session(Session.Config({3}), Nothing, "COM3")
             s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
                       Assert.Equal("1: COM3" & vbCrLf, Session.Top.tNodeList.Text)
             Assert.Equal({"COM3: TX: Query Revision", "COM3: RX: Revision Level 3", "COM3: TX: Query Status", "COM3: RX: Ack Query Status; LIN Box is Okay",
@@ -35,7 +35,7 @@ Public Class StartWithoutBoxTests
 
     <Fact>
     Public Sub WithNoBoxOnThePortTheProgramSaysSoAndGoesOn()
-        Using s As New Session(Session.Config(3), Nothing)
+        Using s As New Session(Session.Config({3}), Nothing)
             s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
                       Assert.Equal("COM3: Trouble accessing COM port.", Session.Lines()(0))
                   End Function)
@@ -44,7 +44,7 @@ Public Class StartWithoutBoxTests
 
     <Fact>
     Public Sub ABoxEndedWhileRunningIsNotConnected()
-        Using s As New Session(Session.Config(3), "12 34" & vbCrLf, "COM3")
+        Using s As New Session(Session.Config({3}), "12 34" & vbCrLf, "COM3")
             s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
                       s.EndBox("COM3")
                       Dim pressed = DateTime.Now
