@@ -26,7 +26,12 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
         /// <summary>Modal 1 shows the form as a dialog of its owner; 0 shows it modeless.</summary>
         public static void ShowForm(Form form, int modal, Form owner)
         {
-            if (modal == 1) form.ShowDialog(owner); else form.Show(owner);
+            if (modal != 1) { form.Show(owner); return; }
+            var enabled = new List<Form>();
+            foreach (Form open in Application.OpenForms) if (open.Enabled) enabled.Add(open);
+            form.ShowDialog(owner);
+            // Mono leaves the other forms disabled when a dialog ends by hiding itself.
+            foreach (var open in enabled) open.Enabled = true;
         }
     }
 

@@ -142,7 +142,7 @@ L0:
 			' Shifts the later port numbers down one place to close the gap, then saves and
 			' rebuilds the numbered list so that line numbers match the indices again.
 			For Dum = SelectedNode + 1 To Number_of_Ports
-				PortNum(Dum - 1) = PortNum(Dum)
+				PortNum(Dum - 2) = PortNum(Dum - 1)
 			Next Dum
 			Number_of_Ports = Number_of_Ports - 1
 			SaveData()

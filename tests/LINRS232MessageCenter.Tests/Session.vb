@@ -46,11 +46,33 @@ Friend Class Session
         Return String.Join(" ", {1, message, 9600, badChecksum, 0, noResponse, repeat2, ports.Length}.Concat(ports).Concat({mismatch, recvError, wakeups, lin20, 0, 0, 100}))
     End Function
 
-    Public Shared ReadOnly Property Top As fTop
+    ''' <summary>The program's forms, by their default instances on the program's thread.</summary>
+    Public Shared ReadOnly Property Forms As Global.LINRS232MessageCenter.My.MyProject.MyForms
         Get
-            Return Global.LINRS232MessageCenter.My.MyProject.Forms.fTop
+            Return Global.LINRS232MessageCenter.My.MyProject.Forms
         End Get
     End Property
+
+    Public Shared ReadOnly Property Top As fTop
+        Get
+            Return Forms.fTop
+        End Get
+    End Property
+
+    ''' <summary>LIN.CFG as saved, a value a line.</summary>
+    Public Shared Function Saved() As String()
+        Return File.ReadAllLines(Path.Combine(Folder, "LIN.CFG")).Select(Function(l) l.Trim()).ToArray()
+    End Function
+
+    ''' <summary>Runs the action from the program's message loop, for one that opens a modal dialog.</summary>
+    Public Shared Sub Later(ByVal action As Action)
+        Top.BeginInvoke(action)
+    End Sub
+
+    ''' <summary>What a mouse click or key press on the control raises.</summary>
+    Public Shared Sub Raise(ByVal control As Control, ByVal eventName As String, ByVal args As EventArgs)
+        GetType(Control).GetMethod("On" & eventName, Hidden).Invoke(control, {args})
+    End Sub
 
     ''' <summary>The terminal window's lines, each without its time stamp.</summary>
     Public Shared Function Lines() As List(Of String)
@@ -103,13 +125,14 @@ Friend Class Session
         End SyncLock
         requests.Add(Me)
         If Not finished.WaitOne((seconds + 30) * 1000) Then Throw New TimeoutException("The program's loop stopped")
-        If failure IsNot Nothing Then Throw New Exception("Script failed; terminal: " & String.Join(" | ", lastLines), failure)
+        If failure IsNot Nothing Then Throw New Exception("Script failed; terminal: " & String.Join(" | ", lastLines) & "; messages: " & String.Join(" | ", Messages), failure)
     End Sub
 
     Private Sub RunProgram()
         Dim steps = script().GetEnumerator()
         Dim waitFor As Func(Of Boolean) = AddressOf Started
         Dim busy As Boolean
+        Dim stepCount As Integer
         Dim deadline = DateTime.Now.AddSeconds(seconds)
         ' Dialogs are answered on a timer of their own: a timer doesn't tick while its handler runs.
         answerer = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
@@ -120,8 +143,9 @@ Friend Class Session
                 If busy Then Return
                 busy = True
                 Try
-                    If DateTime.Now > deadline Then Throw New TimeoutException("Timed out")
+                    If DateTime.Now > deadline Then Throw New TimeoutException("Timed out waiting after step " & stepCount)
                     If waitFor() Then
+                        stepCount += 1
                         If steps.MoveNext() Then waitFor = steps.Current Else Finish()
                     End If
                 Catch ex As Exception
@@ -179,10 +203,9 @@ Friend Class Session
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", Hidden).GetValue(f)))
                 Dim buttons = CType(f.GetType().GetField("buttons", Hidden).GetValue(f), Button())
-                Dim chosen = buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso b.DialogResult = Answer)
+                Dim chosen = buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso b.Text.Replace("&", "") = Answer.ToString())
                 If chosen Is Nothing Then chosen = buttons.First(Function(b) b IsNot Nothing)
-                f.DialogResult = chosen.DialogResult
-                f.Close()
+                chosen.PerformClick()
             End If
         Next
     End Sub
