@@ -104,24 +104,29 @@ Public Class BoxCommandTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ClearBuffersIsAcknowledged()
+    ''' <summary>Clicks a button of the main window, and waits for the lines it should bring.</summary>
+    Private Shared Sub ClickShows(ByVal button As Func(Of Button), ByVal ParamArray lines() As String)
         Using s As New Session(Session.Config({3}), Nothing, "COM3")
             s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
-                      Session.Top.bClear.PerformClick()
-                      Yield Session.Shows("COM3: TX: Clear Receive Buffer", "COM3: RX: Ack Clear Receive Buffer; Buffer Cleared")
+                      button().PerformClick()
+                      Yield Session.Shows(lines)
                   End Function)
         End Using
     End Sub
 
     <Fact>
+    Public Sub ClearBuffersIsAcknowledged()
+        ClickShows(Function() Session.Top.bClear, "COM3: TX: Clear Receive Buffer", "COM3: RX: Ack Clear Receive Buffer; Buffer Cleared")
+    End Sub
+
+    <Fact>
     Public Sub SendWakeupIsAcknowledged()
-        Using s As New Session(Session.Config({3}), Nothing, "COM3")
-            s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
-                      Session.Top.bWakeup.PerformClick()
-                      Yield Session.Shows("COM3: TX: Wakeup Signal", "COM3: RX: Ack Send Wake-Up Signal; Wake-Up Sent")
-                  End Function)
-        End Using
+        ClickShows(Function() Session.Top.bWakeup, "COM3: TX: Wakeup Signal", "COM3: RX: Ack Send Wake-Up Signal; Wake-Up Sent")
+    End Sub
+
+    <Fact>
+    Public Sub FastRepeatIsAcknowledged()
+        ClickShows(Function() Session.Top.bFastRepeat, "COM3: TX: Set Fast Repeat Mode", "COM3: RX: Ack Set Fast Reepeat Mode")
     End Sub
 
     <Fact>
@@ -138,15 +143,6 @@ Public Class BoxCommandTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub FastRepeatIsAcknowledged()
-        Using s As New Session(Session.Config({3}), Nothing, "COM3")
-            s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
-                      Session.Top.bFastRepeat.PerformClick()
-                      Yield Session.Shows("COM3: TX: Set Fast Repeat Mode", "COM3: RX: Ack Set Fast Reepeat Mode")
-                  End Function)
-        End Using
-    End Sub
 End Class
 
 Public Class LoggingTests
