@@ -139,10 +139,15 @@ L0:
 			dim Dum2 as Short
 			Ans = MsgBox("Are you sure you want to delete node" & Str(SelectedNode) & " (COM" & VB6.Format(PortNum(SelectedNode - 1), "#0") & ")?", MsgBoxStyle.YesNoCancel, "Confirm Delete Message")
 			If Ans <> MsgBoxResult.Yes Then Exit Sub
-			' Shifts the later port numbers down one place to close the gap, then saves and
-			' rebuilds the numbered list so that line numbers match the indices again.
+			' Shifts the later port numbers and ports down one place to close the gap, then saves
+			' and rebuilds the numbered list so that line numbers match the indices again.
 			For Dum = SelectedNode + 1 To Number_of_Ports
 				PortNum(Dum - 2) = PortNum(Dum - 1)
+				' The open ports move down with their numbers, so each node keeps its own port.
+				GetPort(Dum - 1).Close()
+				GetPort(Dum - 2).Close()
+				GetPort(Dum - 2).PortName = GetPort(Dum - 1).PortName
+				GetPort(Dum - 2).Open()
 			Next Dum
 			Number_of_Ports = Number_of_Ports - 1
 			SaveData()

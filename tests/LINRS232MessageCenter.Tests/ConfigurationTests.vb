@@ -28,7 +28,7 @@ Public Class NodeTests
 
     <Fact>
     Public Sub RemoveSelectedNodeAsksThenClosesTheGapAndSaves()
-        Using s As New Session(Session.Config({3, 4}), Nothing, "COM3", "COM4")
+        Using s As New Session(Session.Config({3, 4}), "12 34" & vbCrLf, "COM3", "COM4")
             s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
                       s.Answer = DialogResult.No
                       Session.Top.bRemoveNode.PerformClick()
@@ -37,6 +37,10 @@ Public Class NodeTests
                       Session.Top.bRemoveNode.PerformClick()
                       Assert.Equal("1: COM4" & vbCrLf, Session.Top.tNodeList.Text)
                       Assert.Equal({"1", "4", "0"}, Session.Saved().Skip(7).Take(3))
+                      ' Node 1 now sends on COM4's port.
+                      s.EndBox("COM3")
+                      Session.Top.bSendMsg.PerformClick()
+                      Yield Session.Shows("COM4: RX: 12 34 LIN 1.3 CKS OK")
                       SelectedNode = 0
                       Session.Top.bRemoveNode.PerformClick()
                       Assert.Equal({"Are you sure you want to delete node 1 (COM3)?", "Are you sure you want to delete node 1 (COM3)?", "No selected node!"}, s.Messages)

@@ -89,7 +89,8 @@ Friend Class Session
 
     ''' <summary>The main window is up and the start's settings pass is over.</summary>
     Public Shared Function Started() As Boolean
-        Return Top.Visible AndAlso (Number_of_Ports = 0 OrElse Lines().Any(Function(l) l.EndsWith("RX: Ack Set Fast Reepeat Interval") OrElse l.EndsWith("Trouble accessing COM port.")))
+        Dim shown = Lines()
+        Return Top.Visible AndAlso (shown.Where(Function(l) l.EndsWith("RX: Ack Set Fast Reepeat Interval")).Count() = Number_of_Ports OrElse shown.Any(Function(l) l.EndsWith("Trouble accessing COM port.")))
     End Function
 
     Public Sub StartBox(ByVal port As String)
