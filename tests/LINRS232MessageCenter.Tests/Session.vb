@@ -4,11 +4,11 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs the program as its user does: Sub Main on a UI thread of its own, in the program's folder,
-''' with LIN box stand-ins on pseudo-terminals. A script steps along on a timer inside the
-''' program's own event loop: each Yield waits until its condition holds. Message boxes are
-''' answered and recorded, and the save dialog is given LogFile. When the script ends, the thread
-''' is aborted, since the program's loop only ends in End, which would end the test run too.
+''' Runs the program as its user does: Sub Main on a UI thread, in the program's folder, with LIN
+''' box stand-ins on pseudo-terminals. A script steps along on a timer inside the program's own
+''' event loop: each Yield waits until its condition holds. Message boxes are answered and
+''' recorded, and the save dialog is given LogFile. xunit runs in the default AppDomain
+''' (xunit.runner.json), where no unload waits for the program's loop, which never returns.
 ''' </summary>
 Friend Class Session
     Implements IDisposable
@@ -141,7 +141,7 @@ Friend Class Session
         ticker = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
         AddHandler ticker.Tick,
             Sub()
-                If busy Then Return
+                If busy OrElse Not ProgramIdle() Then Return
                 busy = True
                 Try
                     If DateTime.Now > deadline Then Throw New TimeoutException("Timed out waiting after step " & stepCount)
@@ -171,6 +171,21 @@ Friend Class Session
         GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(app, New ApplicationServices.AssemblyInfo(GetType(MainModLINRS232).Assembly))
         MainModLINRS232.Main()
     End Sub
+
+    ''' <summary>
+    ''' A step runs only where a user could act: from the program's main loop or a modal dialog,
+    ''' not from the events that the program's own handlers pump (a file may be open there).
+    ''' </summary>
+    Private Shared Function ProgramIdle() As Boolean
+        ' Frame by frame from the innermost: the whole stack grows deep with the nested sessions.
+        For depth = 1 To 100
+            Dim method = New StackFrame(depth).GetMethod()
+            If method Is Nothing Then Exit For
+            If method.Name = "ShowDialog" Then Return True
+            If method.DeclaringType IsNot Nothing AndAlso method.DeclaringType.Assembly Is GetType(MainModLINRS232).Assembly Then Return method.Name = "fTop_Load"
+        Next
+        Return False
+    End Function
 
     ''' <summary>
     ''' The program's own loop ends only in End, which would end the test run too: so its ports are
