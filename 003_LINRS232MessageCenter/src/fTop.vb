@@ -143,7 +143,6 @@ L0:
 			' and rebuilds the numbered list so that line numbers match the indices again.
 			For Dum = SelectedNode + 1 To Number_of_Ports
 				PortNum(Dum - 2) = PortNum(Dum - 1)
-				' The open ports move down with their numbers, so each node keeps its own port.
 				GetPort(Dum - 1).Close()
 				GetPort(Dum - 2).Close()
 				GetPort(Dum - 2).PortName = GetPort(Dum - 1).PortName
