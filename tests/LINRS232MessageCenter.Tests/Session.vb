@@ -168,7 +168,7 @@ Friend Class Session
         Next
         ' Run as an exe, the program is the entry assembly, whose folder My.Application.Info names.
         Dim app = Global.LINRS232MessageCenter.My.MyProject.Application
-        GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(app, New ApplicationServices.AssemblyInfo(GetType(MainModLINRS232).Assembly))
+        GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Hidden).SetValue(app, New ApplicationServices.AssemblyInfo(GetType(MainModLINRS232).Assembly))
         MainModLINRS232.Main()
     End Sub
 
