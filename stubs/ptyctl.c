@@ -2,10 +2,13 @@
  * Mono's SerialPort asks for them (TIOCMGET) at Open and on every CtsHolding, and a
  * pseudo-terminal refuses. Here TIOCMGET on a pseudo-terminal answers CTS held while the other
  * end (the LIN box stand-in) is open, and not held once it is closed; TIOCMSET, TIOCMBIS and
- * TIOCMBIC are accepted. Every other call goes to the real ioctl.
+ * TIOCMBIC are accepted. FIONREAD on a pseudo-terminal whose other end has closed, which fails
+ * there with EIO, answers an empty input buffer (0 bytes), as a serial port with its device
+ * unplugged does. Every other call goes to the real ioctl.
  * Build: gcc -shared -fPIC -o ptyctl.so ptyctl.c -ldl */
 #define _GNU_SOURCE
 #include <dlfcn.h>
+#include <errno.h>
 #include <poll.h>
 #include <stdarg.h>
 #include <sys/ioctl.h>
@@ -36,5 +39,10 @@ int ioctl(int fd, unsigned long request, ...)
         }
         return 0;
     }
-    return real_ioctl(fd, request, arg);
+    int r = real_ioctl(fd, request, arg);
+    if (r == -1 && errno == EIO && request == FIONREAD && is_pty(fd)) {
+        *(int *)arg = 0;
+        return 0;
+    }
+    return r;
 }

@@ -46,7 +46,7 @@ Partial Class fAddNode
         Me.lbCOM.Location = New System.Drawing.Point(145, 12)
         Me.lbCOM.Name = "lbCOM"
         Me.lbCOM.ScrollAlwaysVisible = True
-        Me.lbCOM.Size = New System.Drawing.Size(120, 18)
+        Me.lbCOM.Size = New System.Drawing.Size(120, 30)
         Me.lbCOM.TabIndex = 3
         '
         'bAdd

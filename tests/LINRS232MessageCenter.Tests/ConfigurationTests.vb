@@ -1,6 +1,15 @@
 Imports System.IO
 
 Public Class NodeTests
+    ''' <summary>A mouse click on the list's first row, which must lie whole in the list's client area.</summary>
+    Private Shared Sub ClickFirstRow(ByVal list As ListBox)
+        Dim row = list.GetItemRectangle(0)
+        Assert.True(list.ClientRectangle.Contains(row))
+        Dim args As New MouseEventArgs(MouseButtons.Left, 1, row.X + row.Width \ 2, row.Y + row.Height \ 2, 0)
+        Session.Raise(list, "MouseDown", args)
+        Session.Raise(list, "MouseUp", args)
+    End Sub
+
     <Fact>
     Public Sub AddANodeListsThePortsThatOpenedAndAddsTheChosenOne()
         Using s As New Session(Session.Config({}), Nothing, "COM3", "COM4")
@@ -8,16 +17,17 @@ Public Class NodeTests
                       Session.Top.bAddNode.PerformClick()
                       Dim add = Session.Forms.fAddNode
                       Assert.Equal({"COM3", "COM4"}, add.lbCOM.Items.Cast(Of String)())
-                      add.lbCOM.SelectedIndex = 1
+                      ClickFirstRow(add.lbCOM)
+                      Assert.Equal("COM3", add.lbCOM.SelectedItem)
                       add.bAdd.PerformClick()
-                      Assert.Equal("1: COM4" & vbCrLf, Session.Top.tNodeList.Text)
-                      Assert.Equal({"1", "4"}, Session.Saved().Skip(7).Take(2))
+                      Assert.Equal("1: COM3" & vbCrLf, Session.Top.tNodeList.Text)
+                      Assert.Equal({"1", "3"}, Session.Saved().Skip(7).Take(2))
                       Assert.True(GetPort(0).IsOpen)
                       ' A port that can't be opened turns the list red.
                       s.EndBox("COM3")
                       Session.Top.bAddNode.PerformClick()
                       add = Session.Forms.fAddNode
-                      add.lbCOM.SelectedIndex = 0
+                      ClickFirstRow(add.lbCOM)
                       add.bAdd.PerformClick()
                       Assert.Equal(Drawing.Color.FromArgb(255, 0, 0).ToArgb(), add.lbCOM.BackColor.ToArgb())
                       Assert.Equal({"Could not open port COM3!"}, s.Messages)

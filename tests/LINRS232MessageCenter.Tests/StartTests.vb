@@ -52,6 +52,8 @@ Public Class StartWithoutBoxTests
                       Yield Session.Shows("COM3: LIN Box is not connected!")
                       Assert.True((DateTime.Now - pressed).TotalSeconds >= 1.5)
                       Assert.DoesNotContain("COM3: TX: Message 12 34", Session.Lines())
+                      ' Unplugged, the port reads empty, though Timer1 went on reading it.
+                      Assert.DoesNotContain("COM3: Trouble accessing COM port.", Session.Lines())
                   End Function)
         End Using
     End Sub
