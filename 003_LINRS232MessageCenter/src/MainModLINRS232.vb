@@ -130,6 +130,8 @@ WriteError:
 
         On Error GoTo FileOpenError
         For i = 1 To Number_of_Ports
+            ' A port that is not open, such as one that failed to open at the start, is skipped.
+            If Not GetPort(i - 1).IsOpen Then Continue For
             ' A full PC buffer (BytesToRead equal to ReadBufferSize) is treated as an overflow.
             ' Its contents are discarded, and the port is closed and reopened.
             If GetPort(i - 1).ReadBufferSize = GetPort(i - 1).BytesToRead Then
@@ -167,6 +169,7 @@ WriteError:
 
 FileOpenError:
         On Error Resume Next
+        in_background = False
         Add_Text(PortNum(i - 1), "Trouble accessing COM port.")
     End Sub
 
@@ -545,6 +548,7 @@ AcceptChar:     Call Update_Cks(i, RecvChar)
 DiskError:
             On Error Resume Next
             MsgBox("Error Saving to Log File!  Saved " & VB6.Format(logfilesize, "#0") & " bytes already.", MsgBoxStyle.Critical, "Error")
+            logging = False
             On Error GoTo DiskFatalError
             FileClose(2)
             GoTo DiskSuccess

@@ -69,7 +69,7 @@ Friend Class fAddMsg
 			If Selected_Message > 1 And Number_of_Messages >= 1 Then
 				For Msg = 1 To Selected_Message - 1
 					Input(1, buffer)
-					PrintLine(3, buffer)
+					WriteLine(3, buffer)
 				Next Msg
 			End If
 			PrintLine(3, Message)
@@ -79,18 +79,13 @@ Friend Class fAddMsg
 				Input(1, buffer)
 				For Msg = Selected_Message + 1 To Number_of_Messages
 					Input(1, buffer)
-					PrintLine(3, buffer)
+					WriteLine(3, buffer)
 				Next Msg
 			End If
 			If Number_of_Messages > 0 Then
 				FileClose(1)
 			End If
 			FileClose(3)
-			
-			' A selection past the end means Message was added as a new last entry.
-			If Selected_Message > Number_of_Messages Then
-				Number_of_Messages = Number_of_Messages + 1
-			End If
 			
 			' LIN.MSG is opened for output only after LIN.TMP is complete, so a failure before
 			' this point leaves LIN.MSG as it was.
@@ -100,13 +95,18 @@ Friend Class fAddMsg
 			FileOpen(3, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Output)
 			Do While Not EOF(1)
 				Input(1, buffer)
-				PrintLine(3, buffer)
+				WriteLine(3, buffer)
 			Loop 
 			
 			FileClose(3)
 			On Error GoTo L1
 			FileClose(1)
 			On Error Resume Next
+			
+			' A selection past the end means Message was added as a new last entry.
+			If Selected_Message > Number_of_Messages Then
+				Number_of_Messages = Number_of_Messages + 1
+			End If
 			
 			Me.Hide()
 		Else
@@ -139,6 +139,9 @@ L6:
 		Exit Sub
 L7:
 		MsgBox("File error modifying " & My.Application.Info.DirectoryPath & "\LIN.MSG.")
+		On Error Resume Next
+		FileClose(1)
+		FileClose(3)
 
 	End Sub
 	

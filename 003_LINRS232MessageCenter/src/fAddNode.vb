@@ -24,6 +24,7 @@ Friend Class fAddNode
 		If GetPort(Number_of_Ports).IsOpen Then GetPort(Number_of_Ports).Close()
 		
         GetPort(Number_of_Ports).BaudRate = 38400
+		GetPort(Number_of_Ports).Handshake = IO.Ports.Handshake.None
 		GetPort(Number_of_Ports).RtsEnable = True
 		GetPort(Number_of_Ports).DtrEnable = False
         GetPort(Number_of_Ports).Encoding = System.Text.Encoding.Default

@@ -40,7 +40,7 @@ Friend Class fMsgWindow
         Do While Not EOF(1)
             Input(1, Tmp0)
             If I <> Selected_Message Then
-                PrintLine(3, Tmp0)
+                WriteLine(3, Tmp0)
             End If
             I = I + 1
         Loop
@@ -52,7 +52,7 @@ Friend Class fMsgWindow
         FileOpen(3, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Output)
         Do While Not EOF(1)
             Input(1, Tmp0)
-            PrintLine(3, Tmp0)
+            WriteLine(3, Tmp0)
         Loop
         FileClose(1)
         FileClose(3)
@@ -119,7 +119,7 @@ E7:
             Input(1, Tmp0)
             Number_of_Messages = Number_of_Messages + 1
             ' Leaving through ErrReadAll caps the count at 1000, and only that many are listed.
-            If Number_of_Messages > 1000 Then
+            If Number_of_Messages > 1000 And Not EOF(1) Then
                 MsgBox(My.Application.Info.DirectoryPath & "\LIN.MSG has more than 1000 msgs!  We only have memory for 1000.")
                 GoTo ErrReadAll
             End If
@@ -159,7 +159,7 @@ ErrOpen:
     End Sub
 
     Private Sub Text1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text1.Click
-        Dim Pos As Short
+        Dim Pos As Integer
         Dim I As Integer
         Dim J As Short
         ' SelectionStart is 0-based and Mid is 1-based, so only characters 1 to Pos-1 are scanned;

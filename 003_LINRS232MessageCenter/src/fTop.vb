@@ -77,7 +77,7 @@ Partial Friend Class fTop
 		If logging = False Then
 			On Error GoTo L1
 			CDSave.Title = "Select Log File to Save As"
-			CDSave.ShowDialog()
+			If CDSave.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then GoTo L1
 			On Error GoTo L0
 			' Reset here because the size is counted per log file.
 			logfilesize = 0
@@ -366,6 +366,7 @@ L2:
 L3:
 		On Error Resume Next
 		Add_Text(PortNum(SelectedNode - 1), "Trouble accessing COM port")
+		bSendMsg.Enabled = True
 		Exit Sub
 L4:
 		On Error Resume Next
@@ -666,8 +667,8 @@ L0:
 			' The PC link always runs at 38400 with RTS/CTS handshake. CtsHolding is used
 			' throughout as the sign that a box is attached.
 			GetPort(tS - 1).BaudRate = 38400
-			GetPort(tS - 1).Handshake = (IO.Ports.Handshake.RequestToSend)
 			GetPort(tS - 1).RtsEnable = True
+			GetPort(tS - 1).Handshake = (IO.Ports.Handshake.RequestToSend)
 			GetPort(tS - 1).DtrEnable = False
 			GetPort(tS - 1).Encoding = System.Text.ASCIIEncoding.Default
 			GetPort(tS - 1).Open()
@@ -1227,6 +1228,7 @@ L0:
 L0:
 
         On Error Resume Next
+        In_Message_Send = False
         Add_Text(PortNum(portidx), "Trouble accessing COM port.")
 
     End Sub

@@ -125,11 +125,11 @@ Public Class MessageEditorTests
 
     <Fact>
     Public Sub EditMessagesListsSelectsAndDeletes()
-        Using s As New Session(Session.Config({}), "12 34" & vbCrLf & "3C" & vbCrLf & "05 06" & vbCrLf)
+        Using s As New Session(Session.Config({}), "12 34" & vbCrLf & "3C" & vbCrLf & """05, 06""" & vbCrLf)
             s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
                       Session.Top.bEditMsg.PerformClick()
                       Dim w = Session.Forms.fMsgWindow
-                      Assert.Equal("Message 1: 12 34" & vbCrLf & "Message 2: 3C" & vbCrLf & "Message 3: 05 06" & vbCrLf, w.Text1.Text)
+                      Assert.Equal("Message 1: 12 34" & vbCrLf & "Message 2: 3C" & vbCrLf & "Message 3: 05, 06" & vbCrLf, w.Text1.Text)
                       w.Text2.Text = "3"
                       Assert.Equal(3, Selected_Message)
                       Assert.Equal("3", Session.Saved()(1))
@@ -139,8 +139,8 @@ Public Class MessageEditorTests
                       Session.Raise(w.Text1, "Click", EventArgs.Empty)
                       Assert.Equal("2", w.Text2.Text)
                       w.Command2.PerformClick()
-                      Assert.Equal("12 34" & vbCrLf & "05 06" & vbCrLf, MessageFile())
-                      Assert.Equal("Message 1: 12 34" & vbCrLf & "Message 2: 05 06" & vbCrLf, w.Text1.Text)
+                      Assert.Equal("""12 34""" & vbCrLf & """05, 06""" & vbCrLf, MessageFile())
+                      Assert.Equal("Message 1: 12 34" & vbCrLf & "Message 2: 05, 06" & vbCrLf, w.Text1.Text)
                       Assert.Equal({"Are you sure you want to delete message 2?"}, s.Messages)
                   End Function)
         End Using
@@ -164,7 +164,7 @@ Public Class MessageEditorTests
                       a.Command2.PerformClick()
                       Yield Function() Not a.Visible
                       Yield Function() Not Session.Forms.fAddMsg.Visible
-                      Assert.Equal("12 34" & vbCrLf & "2A 0F FF" & vbCrLf, MessageFile())
+                      Assert.Equal("""12 34""" & vbCrLf & """2A 0F FF""" & vbCrLf, MessageFile())
                       ' Edit the selected message: Backspace in an empty field cuts it there.
                       w.Text2.Text = "2"
                       Session.Later(Sub() w.Command3.PerformClick())
@@ -175,7 +175,7 @@ Public Class MessageEditorTests
                       Session.Raise(a._tMsgData_2, "KeyPress", New KeyPressEventArgs(ChrW(8)))
                       a.Command2.PerformClick()
                       Yield Function() Not Session.Forms.fAddMsg.Visible
-                      Assert.Equal("12 34" & vbCrLf & "2A 0F" & vbCrLf, MessageFile())
+                      Assert.Equal("""12 34""" & vbCrLf & """2A 0F""" & vbCrLf, MessageFile())
                       ' A first byte over 3F is refused; Cancel leaves LIN.MSG as it was.
                       Session.Later(Sub() w.Command3.PerformClick())
                       Yield Function() Session.Forms.fAddMsg.Visible
@@ -185,7 +185,36 @@ Public Class MessageEditorTests
                       Assert.Equal({"Message entered is not valid."}, s.Messages)
                       a.Command1.PerformClick()
                       Yield Function() Not Session.Forms.fAddMsg.Visible
-                      Assert.Equal("12 34" & vbCrLf & "2A 0F" & vbCrLf, MessageFile())
+                      Assert.Equal("""12 34""" & vbCrLf & """2A 0F""" & vbCrLf, MessageFile())
+                      ' LIN.MSG cut to one message by another program: saving message 1 fails, the next add works.
+                      File.WriteAllText(Path.Combine(Session.Folder, "LIN.MSG"), "12 34" & vbCrLf)
+                      w.Text2.Text = "1"
+                      Session.Later(Sub() w.Command3.PerformClick())
+                      Yield Function() Session.Forms.fAddMsg.Visible
+                      Session.Forms.fAddMsg.Command2.PerformClick()
+                      Session.Forms.fAddMsg.Command1.PerformClick()
+                      Yield Function() Not Session.Forms.fAddMsg.Visible
+                      Session.Later(Sub() w.Command1.PerformClick())
+                      Yield Function() Session.Forms.fAddMsg.Visible
+                      Session.Forms.fAddMsg._tMsgData_0.Text = "3C"
+                      Session.Forms.fAddMsg.Command2.PerformClick()
+                      Yield Function() Not Session.Forms.fAddMsg.Visible
+                      Assert.Equal({"Message entered is not valid.", "File error modifying " & Session.Folder & "\LIN.MSG."}, s.Messages)
+                      Assert.Equal("""12 34""" & vbCrLf & """3C""" & vbCrLf, MessageFile())
+                  End Function)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AClickFarDownALongListSelectsThatMessage()
+        Using s As New Session(Session.Config({}), String.Concat(Enumerable.Repeat(String.Concat(Enumerable.Repeat("12 34 56 78 9A BC DE F0 ", 14)) & vbCrLf, 100)))
+            s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
+                      Session.Top.bEditMsg.PerformClick()
+                      Dim w = Session.Forms.fMsgWindow
+                      Assert.True(w.Text1.TextLength > 32767)
+                      w.Text1.SelectionStart = w.Text1.TextLength - 5
+                      Session.Raise(w.Text1, "Click", EventArgs.Empty)
+                      Assert.Equal("100", w.Text2.Text)
                   End Function)
         End Using
     End Sub

@@ -160,6 +160,12 @@ Public Class LoggingTests
                       Dim logged = File.ReadAllLines(s.LogFile)
                       Assert.Equal({"COM3: TX: Clear Receive Buffer", "COM3: RX: Ack Clear Receive Buffer; Buffer Cleared"}, logged.Select(Function(l) l.Substring(9)))
                       Assert.Equal({"Logging has not been started yet!", "Log file size " & New FileInfo(s.LogFile).Length & " saved to " & s.LogFile}, s.Messages)
+                      ' Cancelling the next choice of file leaves the saved log as it is.
+                      Dim saved = s.LogFile
+                      s.LogFile = ""
+                      Session.Top.bStartLogging.PerformClick()
+                      Assert.Equal(logged, File.ReadAllLines(saved))
+                      Assert.Equal("Logging cancelled.", s.Messages.Last())
                   End Function)
         End Using
     End Sub

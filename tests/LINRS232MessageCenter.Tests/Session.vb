@@ -7,7 +7,7 @@ Imports System.Threading
 ''' Runs the program as its user does: Sub Main on a UI thread, in the program's folder, with LIN
 ''' box stand-ins on pseudo-terminals. A script steps along on a timer inside the program's own
 ''' event loop: each Yield waits until its condition holds. Message boxes are answered and
-''' recorded, and the save dialog is given LogFile. xunit runs in the default AppDomain
+''' recorded, and the save dialog is given LogFile, or cancelled where it is "". xunit runs in the default AppDomain
 ''' (xunit.runner.json), where no unload waits for the program's loop, which never returns.
 ''' </summary>
 Friend Class Session
@@ -213,7 +213,7 @@ Friend Class Session
         Dim dialog = CType(GetType(CommonDialog).GetField("form", Hidden).GetValue(Top.CDSave), Form)
         If LogFile IsNot Nothing AndAlso dialog IsNot Nothing AndAlso dialog.Visible Then
             CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(Top.CDSave), ComboBox).Text = LogFile
-            CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(Top.CDSave), Button).PerformClick()
+            CType(GetType(FileDialog).GetField(If(LogFile = "", "cancelButton", "openSaveButton"), Hidden).GetValue(Top.CDSave), Button).PerformClick()
         End If
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name = "MessageBoxForm" Then

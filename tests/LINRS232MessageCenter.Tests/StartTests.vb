@@ -35,9 +35,20 @@ Public Class StartWithoutBoxTests
 
     <Fact>
     Public Sub WithNoBoxOnThePortTheProgramSaysSoAndGoesOn()
-        Using s As New Session(Session.Config({3}), Nothing)
+        Using s As New Session(Session.Config({3, 4}), "12 34" & vbCrLf, "COM3")
             s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
-                      Assert.Equal("COM3: Trouble accessing COM port.", Session.Lines()(0))
+                      Assert.Equal("COM4: Trouble accessing COM port.", Session.Lines()(0))
+                      ' A send on that node says so and leaves the button for the next send.
+                      Session.Top.tNodeList.SelectionStart = 12
+                      Session.Raise(Session.Top.tNodeList, "Click", EventArgs.Empty)
+                      Session.Top.bSendMsg.PerformClick()
+                      Assert.Contains("COM4: Trouble accessing COM port", Session.Lines())
+                      Assert.True(Session.Top.bSendMsg.Enabled)
+                      ' The node whose port opened goes on, its replies shown.
+                      Session.Top.tNodeList.SelectionStart = 3
+                      Session.Raise(Session.Top.tNodeList, "Click", EventArgs.Empty)
+                      Session.Top.bSendMsg.PerformClick()
+                      Yield Session.Shows("COM3: RX: 12 34 LIN 1.3 CKS OK")
                   End Function)
         End Using
     End Sub
