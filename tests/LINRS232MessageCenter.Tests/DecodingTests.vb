@@ -51,8 +51,10 @@ Public Class DecodingTests
                       Session.Top.bRepeat.PerformClick()
                       Yield Function() Session.Lines().Any(Function(l) l.StartsWith("COM3: RX: 12 34") OrElse l.StartsWith("COM3: RX: 01 02"))
                       Assert.NotEqual(0, Repeat_ID)
-                      Yield AddressOf Idle
-                      recvstr(0) = bad
+                      ' Between two replies, the bad one goes ahead of those still waiting: the repeat
+                      ' can send faster than a busy machine works through its replies.
+                      Yield Function() recvstate(0) = 0
+                      recvstr(0) = bad & recvstr(0)
                       Yield Session.Shows(line)
                       Assert.Equal(0, Repeat_ID)
                       Assert.Equal("Send Selected Message Repeatedly", Session.Top.bRepeat.Text)
