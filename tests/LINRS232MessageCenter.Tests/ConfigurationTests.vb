@@ -191,13 +191,15 @@ Public Class MessageEditorTests
                       w.Text2.Text = "1"
                       Session.Later(Sub() w.Command3.PerformClick())
                       Yield Function() Session.Forms.fAddMsg.Visible
-                      Session.Forms.fAddMsg.Command2.PerformClick()
-                      Session.Forms.fAddMsg.Command1.PerformClick()
+                      a = Session.Forms.fAddMsg
+                      a.Command2.PerformClick()
+                      a.Command1.PerformClick()
                       Yield Function() Not Session.Forms.fAddMsg.Visible
                       Session.Later(Sub() w.Command1.PerformClick())
                       Yield Function() Session.Forms.fAddMsg.Visible
-                      Session.Forms.fAddMsg._tMsgData_0.Text = "3C"
-                      Session.Forms.fAddMsg.Command2.PerformClick()
+                      a = Session.Forms.fAddMsg
+                      a._tMsgData_0.Text = "3C"
+                      a.Command2.PerformClick()
                       Yield Function() Not Session.Forms.fAddMsg.Visible
                       Assert.Equal({"Message entered is not valid.", "File error modifying " & Session.Folder & "\LIN.MSG."}, s.Messages)
                       Assert.Equal("""12 34""" & vbCrLf & """3C""" & vbCrLf, MessageFile())

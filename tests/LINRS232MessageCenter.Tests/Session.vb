@@ -7,8 +7,9 @@ Imports System.Threading
 ''' Runs the program as its user does: Sub Main on a UI thread, in the program's folder, with LIN
 ''' box stand-ins on pseudo-terminals. A script steps along on a timer inside the program's own
 ''' event loop: each Yield waits until its condition holds. Message boxes are answered and
-''' recorded, and the save dialog is given LogFile, or cancelled where it is "". xunit runs in the default AppDomain
-''' (xunit.runner.json), where no unload waits for the program's loop, which never returns.
+''' recorded, and the save dialog is given LogFile, or cancelled where it is "". xunit runs in the
+''' default AppDomain (xunit.runner.json), where no unload waits for the program's loop, which
+''' never returns.
 ''' </summary>
 Friend Class Session
     Implements IDisposable
