@@ -209,6 +209,7 @@ Public Class MessageEditorTests
 
     <Fact>
     Public Sub AClickFarDownALongListSelectsThatMessage()
+        ' Mono's text box lays out long lines slowly: on a slow machine the list takes over a minute.
         Using s As New Session(Session.Config({}), String.Concat(Enumerable.Repeat(String.Concat(Enumerable.Repeat("12 34 56 78 9A BC DE F0 ", 14)) & vbCrLf, 100)))
             s.Run(Iterator Function() As IEnumerable(Of Func(Of Boolean))
                       Session.Top.bEditMsg.PerformClick()
@@ -217,7 +218,7 @@ Public Class MessageEditorTests
                       w.Text1.SelectionStart = w.Text1.TextLength - 5
                       Session.Raise(w.Text1, "Click", EventArgs.Empty)
                       Assert.Equal("100", w.Text2.Text)
-                  End Function)
+                  End Function, 300)
         End Using
     End Sub
 End Class
