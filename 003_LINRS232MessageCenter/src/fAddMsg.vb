@@ -335,11 +335,11 @@ BadData:
         ' 7, the third byte.
         Column = 1 + (MsgIndex * 3)
 
-        For Index = 1 To 9
+        For Index = 1 To MAX_ON_SCREEN
             lNum(Index - 1).Text = MsgIndex + Index
         Next Index
 
-        For Index = MsgIndex + 1 To MsgIndex + 9
+        For Index = MsgIndex + 1 To MsgIndex + MAX_ON_SCREEN
 
             If Len(Message) < Column Then
                 GoTo OutOfFillData
@@ -403,8 +403,8 @@ NextIndex:
         Next Index
 OutOfFillData:
         Valid = True
-        ' When the loop runs to the end, Index is MsgIndex+10 and nothing is blanked.
-        While Index <= MsgIndex + 9
+        ' When the loop runs to the end, Index is MsgIndex+MAX_ON_SCREEN+1 and nothing is blanked.
+        While Index <= MsgIndex + MAX_ON_SCREEN
             tMsgData(Index - (MsgIndex + 1)).Text = ""
             tMsgData(Index - (MsgIndex + 1)).BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 255, 255))
             Index = Index + 1

@@ -198,15 +198,16 @@ Friend Class fConfigure
 	End Sub
 	
 	''' <summary>
-	''' Val reads only leading digits, so "9600abc" gives 9600 and an empty box gives 0. Only 1000
-	''' to 20000 inclusive is saved and flagged for sending; anything else just turns the box red.
+	''' Val reads only leading digits, so "9600abc" gives 9600 and an empty box gives 0. Only
+	''' MIN_BAUD to MAX_BAUD inclusive is saved and flagged for sending; anything else just turns
+	''' the box red.
 	''' </summary>
 	Private Sub tBaud_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tBaud.TextChanged
         Try
             ' Values too large for Integer throw here and land in the Catch.
             BaudRate = CInt(Val(tBaud.Text))
             ' BaudRate keeps whatever was parsed, even when the box turns red.
-            If BaudRate > 20000 Or BaudRate < 1000 Then
+            If BaudRate > MAX_BAUD Or BaudRate < MIN_BAUD Then
                 tBaud.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
             Else
                 tBaud.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 255, 255))

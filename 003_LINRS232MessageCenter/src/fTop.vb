@@ -410,8 +410,7 @@ L5:
 		End If
 L0:
 		Add_Text(PortNum(SelectedNode - 1), "TX: Wakeup Signal")
-		' Command 130 carries no data.
-		Send_Message(SelectedNode - 1, CShort(130), "")
+		Send_Message(SelectedNode - 1, SEND_WAKEUP_SIGNAL, "")
 		GoTo L2
 L1:
 		TimeStamp = HundredMsec
@@ -496,7 +495,7 @@ L0:
 		' renewed once the send has finished.
 		ClearBufferOccurred(SelectedNode - 1) = True
 		ClearBufferTimestamp(SelectedNode - 1) = HundredMsec
-		Send_Message(SelectedNode - 1, CShort(129), "")
+		Send_Message(SelectedNode - 1, CLEAR_RECEIVE_BUFFER, "")
 		ClearBufferOccurred(SelectedNode - 1) = True
 		ClearBufferTimestamp(SelectedNode - 1) = HundredMsec
 		GoTo L2
@@ -588,10 +587,10 @@ L3:
 		Selected_Message = Val(sStr)
 		Input(1, sStr)
 		BaudRate = Val(sStr)
-		' Rates outside 1000 to 20000 (&H4E20) fall back to 9600. This is the LIN bus rate sent to
+		' Rates outside MIN_BAUD to MAX_BAUD fall back to 9600. This is the LIN bus rate sent to
 		' the box, not the PC link speed, which is fixed at 38400 below.
-		If BaudRate > &H4E20S Then BaudRate = 9600
-		If BaudRate < 1000 Then BaudRate = 9600
+		If BaudRate > MAX_BAUD Then BaudRate = 9600
+		If BaudRate < MIN_BAUD Then BaudRate = 9600
 		Input(1, sStr)
 		If Val(sStr) >= 1 Then BadChecksum = True Else BadChecksum = False
 		Input(1, sStr)
@@ -630,7 +629,7 @@ L3:
 
 		Input(1, sStr)
 		FastRepeatInterval = Val(sStr)
-		' Held to 0 to 5000 so it fits the two bytes sent with command 151.
+		' Held to 0 to 5000 so it fits the two bytes sent with SET_FAST_REPEAT_INTERVAL.
 		If FastRepeatInterval > 5000 Then FastRepeatInterval = 5000
 		If FastRepeatInterval < 0 Then FastRepeatInterval = 0
 
@@ -677,7 +676,7 @@ L0:
 		Select_Node()
 L1:
 
-		' Each box is asked for its revision (132) and then its status (131). Each step waits up
+		' Each box is asked for its revision and then its status. Each step waits up
 		' to 30 ticks for Ack_Received to match. The main loop jumps back here when SendQuery is
 		' set.
 		For tS = 1 To Number_of_Ports
@@ -696,16 +695,16 @@ L2:
 			Ack_Received = 0
 			Add_Text(PortNum(tS - 1), "TX: Query Revision")
 			On Error GoTo L10
-			Send_Message(tS - 1, CShort(132), "")
+			Send_Message(tS - 1, QUERY_REVISION, "")
 			TimeStamp = HundredMsec
-			Do While (Ack_Received <> 132 And Quit = False And Elapsed(TimeStamp) < 30)
+			Do While (Ack_Received <> QUERY_REVISION And Quit = False And Elapsed(TimeStamp) < 30)
 				System.Windows.Forms.Application.DoEvents()
 				RecvBackgroundTask()
 			Loop
 			Add_Text(PortNum(tS - 1), "TX: Query Status")
-			Send_Message(tS - 1, CShort(131), "")
+			Send_Message(tS - 1, QUERY_STATUS, "")
 			TimeStamp = HundredMsec
-			Do While (Ack_Received <> 131 And Quit = False And Elapsed(TimeStamp) < 30)
+			Do While (Ack_Received <> QUERY_STATUS And Quit = False And Elapsed(TimeStamp) < 30)
 				System.Windows.Forms.Application.DoEvents()
 				RecvBackgroundTask()
 			Loop
@@ -750,9 +749,8 @@ L4:
 				GoTo L1
 			End If
 			System.Windows.Forms.Application.DoEvents()
-			' Settings are pushed to every box in this order: baud 146, continuous wakeup 145,
-			' wakeup enable 147, protocol 148, extended wakeups 149, mode 150, fast repeat
-			' interval 151.
+			' Settings are pushed to every box in this order: baud, continuous wakeup, wakeup
+			' enable, protocol, extended wakeups, mode, fast repeat interval.
 			If SendSettings = True Then
 				SendSettings = False
 				For tS = 1 To Number_of_Ports
@@ -764,9 +762,9 @@ L5:
 						' Sent high byte first: 9600 becomes 37 and 128.
 						sStr = Chr(Int(BaudRate / 256)) & Chr(BaudRate And &HFF)
 						Add_Text(PortNum(tS - 1), "TX: Set LIN Bus Baud Rate to" & Str(BaudRate))
-						Send_Message(tS - 1, CShort(146), sStr)
+						Send_Message(tS - 1, SET_LIN_BUS_BAUD_RATE, sStr)
 						TimeStamp = HundredMsec
-						Do While (Ack_Received <> 146 And Quit = False And Elapsed(TimeStamp) < 30)
+						Do While (Ack_Received <> SET_LIN_BUS_BAUD_RATE And Quit = False And Elapsed(TimeStamp) < 30)
 							System.Windows.Forms.Application.DoEvents()
 							RecvBackgroundTask()
 						Loop
@@ -792,9 +790,9 @@ L6:
 						' Adding 48 turns the 0 or 1 byte into the character "0" or "1" for the
 						' log line.
 						Add_Text(PortNum(tS - 1), "TX: Set Continuous Wakeup to " & Chr(Asc(sStr) + 48))
-						Send_Message(tS - 1, CShort(145), sStr)
+						Send_Message(tS - 1, SET_WAKEUP_PENDING, sStr)
 						TimeStamp = HundredMsec
-						Do While (Ack_Received <> 145 And Quit = False And Elapsed(TimeStamp) < 30)
+						Do While (Ack_Received <> SET_WAKEUP_PENDING And Quit = False And Elapsed(TimeStamp) < 30)
 							System.Windows.Forms.Application.DoEvents()
 							RecvBackgroundTask()
 						Loop
@@ -818,9 +816,9 @@ L7:
 							sStr = Chr(0)
 						End If
 						Add_Text(PortNum(tS - 1), "TX: Set Wakeup Enable to " & Chr(Asc(sStr) + 48))
-						Send_Message(tS - 1, CShort(147), sStr)
+						Send_Message(tS - 1, SET_WAKEUPS_ENABLED, sStr)
 						TimeStamp = HundredMsec
-						Do While (Ack_Received <> 147 And Quit = False And Elapsed(TimeStamp) < 30)
+						Do While (Ack_Received <> SET_WAKEUPS_ENABLED And Quit = False And Elapsed(TimeStamp) < 30)
 							System.Windows.Forms.Application.DoEvents()
 							RecvBackgroundTask()
 						Loop
@@ -846,9 +844,9 @@ L7:
 							ModeName = "1.3"
 						End If
 						Add_Text(PortNum(tS - 1), "TX: Set LIN Protocol to " & ModeName)
-						Send_Message(tS - 1, CShort(148), sStr)
+						Send_Message(tS - 1, SET_LIN_PROTOCOL, sStr)
 						TimeStamp = HundredMsec
-						Do While (Ack_Received <> 148 And Quit = False And Elapsed(TimeStamp) < 30)
+						Do While (Ack_Received <> SET_LIN_PROTOCOL And Quit = False And Elapsed(TimeStamp) < 30)
 							System.Windows.Forms.Application.DoEvents()
 							RecvBackgroundTask()
 						Loop
@@ -874,9 +872,9 @@ L7:
 							ModeName = "Disabled"
 						End If
 						Add_Text(PortNum(tS - 1), "TX: Set Extended Wakeups to " & ModeName)
-						Send_Message(tS - 1, CShort(149), sStr)
+						Send_Message(tS - 1, SET_EXTENDED_WAKEUP, sStr)
 						TimeStamp = HundredMsec
-						Do While (Ack_Received <> 149 And Quit = False And Elapsed(TimeStamp) < 30)
+						Do While (Ack_Received <> SET_EXTENDED_WAKEUP And Quit = False And Elapsed(TimeStamp) < 30)
 							System.Windows.Forms.Application.DoEvents()
 							RecvBackgroundTask()
 						Loop
@@ -904,9 +902,9 @@ L7:
 							ModeName = "Master Mode"
 						End If
 						Add_Text(PortNum(tS - 1), "TX: Set Mode to " & ModeName)
-						Send_Message(tS - 1, CShort(150), sStr)
+						Send_Message(tS - 1, SET_MASTER_SLAVE_MODE, sStr)
 						TimeStamp = HundredMsec
-						Do While (Ack_Received <> 150 And Quit = False And Elapsed(TimeStamp) < 30)
+						Do While (Ack_Received <> SET_MASTER_SLAVE_MODE And Quit = False And Elapsed(TimeStamp) < 30)
 							System.Windows.Forms.Application.DoEvents()
 							RecvBackgroundTask()
 						Loop
@@ -926,9 +924,9 @@ L7:
 					If GetPort(tS - 1).CtsHolding Then
 						sStr = Chr(Int(FastRepeatInterval / 256)) & Chr(FastRepeatInterval And &HFFS)
 						Add_Text(PortNum(tS - 1), "TX: Set Fast Repeat Interval to" & Str(FastRepeatInterval))
-						Send_Message(tS - 1, CShort(151), sStr)
+						Send_Message(tS - 1, SET_FAST_REPEAT_INTERVAL, sStr)
 						TimeStamp = HundredMsec
-						Do While (Ack_Received <> 151 And Quit = False And Elapsed(TimeStamp) < 30)
+						Do While (Ack_Received <> SET_FAST_REPEAT_INTERVAL And Quit = False And Elapsed(TimeStamp) < 30)
 							System.Windows.Forms.Application.DoEvents()
 							RecvBackgroundTask()
 						Loop
@@ -1277,8 +1275,7 @@ Xit:
         End If
 L0:
         Add_Text(PortNum(SelectedNode - 1), "TX: Set Fast Repeat Mode")
-        ' Command 152 carries no data.
-        Send_Message(SelectedNode - 1, CShort(152), "")
+        Send_Message(SelectedNode - 1, SET_FAST_REPEAT_MODE, "")
         GoTo L2
 L1:
         TimeStamp = HundredMsec
