@@ -6,7 +6,7 @@ Module MainModLINRS232
     Public Const MIN_BAUD As Short = 1000
     ''' <summary>
     ''' Command codes. An acknowledgement carries the command code in its last byte, and Handle_Recv
-    ''' decodes it as an offset from &amp;H81.
+    ''' decodes it as an offset from CLEAR_RECEIVE_BUFFER.
     ''' </summary>
     Public Const CLEAR_RECEIVE_BUFFER As Short = &H81
     Public Const SEND_WAKEUP_SIGNAL As Short = &H82
@@ -251,10 +251,10 @@ AcceptChar:     Call Update_Cks(i, RecvChar)
                 recvID(i - 1) = RecvChar
                 Call Update_Cks(i, RecvChar)
                 Select Case RecvChar
-                    Case CLEAR_RECEIVE_BUFFER
-                        recvstate(i - 1) = CLEAR_RECEIVE_BUFFER
-                    Case SEND_WAKEUP_SIGNAL
-                        recvstate(i - 1) = SEND_WAKEUP_SIGNAL
+                    Case &H81S
+                        recvstate(i - 1) = 129
+                    Case &H82S
+                        recvstate(i - 1) = 130
                     Case Else
                         If (RecvChar And &HC0S) <> 0 Then
                             Add_Text(PortNum(i - 1), "RX: ILLEGAL ID " & Hex(RecvChar))
@@ -381,12 +381,12 @@ AcceptChar:     Call Update_Cks(i, RecvChar)
                         End If
                     Else
                         Select Case recvID(i - 1)
-                            Case CLEAR_RECEIVE_BUFFER
+                            Case &H81S
                                 ' A reply with ID &H81 carries the revision level in its single
                                 ' byte.
                                 Add_Text(PortNum(i - 1), "RX: Revision Level" & Str(Asc(recvdatastr(i - 1))))
                                 Ack_Received = QUERY_REVISION
-                            Case SEND_WAKEUP_SIGNAL
+                            Case &H82S
                                 ' In an &H82 reply the last byte is the command being acknowledged
                                 ' and the first byte is the error code. &H4F means OK.
                                 Ack_Received = CByte(Asc(Right(recvdatastr(i - 1), 1)))
@@ -394,7 +394,7 @@ AcceptChar:     Call Update_Cks(i, RecvChar)
                                 If ErrorCode = &H4FS Then
                                     ' Offsets 0 to 2 are commands &H81 to &H83, and 16 to 23 are
                                     ' &H91 to &H98.
-                                    Select Case Asc(Right(recvdatastr(i - 1), 1)) - &H81S ' subtract off 129 to get zero length command number
+                                    Select Case Asc(Right(recvdatastr(i - 1), 1)) - CLEAR_RECEIVE_BUFFER ' subtract off 129 to get zero length command number
                                         Case 0
                                             Add_Text(PortNum(i - 1), "RX: Ack Clear Receive Buffer; Buffer Cleared")
                                         Case 1
