@@ -71,16 +71,14 @@ using System.Runtime.InteropServices;
             DShellFolderViewEvents_VerbInvokedEvent e = new DShellFolderViewEvents_VerbInvokedEvent();
             // The handler's answer goes straight back to the folder view, which uses it to decide
             // whether to go on with the command.
-            bool result = parent.RaiseOnVerbInvoked(parent, e);
-            return result;
+            return parent.RaiseOnVerbInvoked(parent, e);
         }
 
 
         public virtual bool DefaultVerbInvoked()
         {
             DShellFolderViewEvents_DefaultVerbInvokedEvent e = new DShellFolderViewEvents_DefaultVerbInvokedEvent();
-            bool result = parent.RaiseOnDefaultVerbInvoked(parent, e);
-            return result;
+            return parent.RaiseOnDefaultVerbInvoked(parent, e);
         }
 
 
@@ -91,8 +89,7 @@ using System.Runtime.InteropServices;
         public virtual bool BeginDrag()
         {
             DShellFolderViewEvents_BeginDragEvent e = new DShellFolderViewEvents_BeginDragEvent();
-            bool result = parent.RaiseOnBeginDrag(parent, e);
-            return result;
+            return parent.RaiseOnBeginDrag(parent, e);
         }
     }
 }

@@ -46,7 +46,7 @@ namespace AxMSCommArray
 
 		public short GetIndex(AxMSCommLib.AxMSComm o)
 		{
-			return (short)this.BaseGetIndex(o);
+			return this.BaseGetIndex(o);
 		}
 
 		[EditorBrowsable(EditorBrowsableState.Never)]
@@ -93,7 +93,7 @@ namespace AxMSCommArray
 		{
 			OnCommEventHandler evt = OnCommEvent;
 			if (evt != null) {
-				evt(RuntimeHelpers.GetObjectValue(sender), e);
+				evt(sender, e);
 			}
 		}
 	}

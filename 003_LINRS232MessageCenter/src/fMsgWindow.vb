@@ -171,7 +171,7 @@ ErrOpen:
                 If I = Pos Then
                     Exit For
                 End If
-                If Mid(Text1.Text, I, 1) = CStr(Chr(13)) Then
+                If Mid(Text1.Text, I, 1) = Chr(13) Then
                     J = J + 1
                 End If
             Next I
@@ -226,7 +226,7 @@ FindMsg:
                 GoTo NoSuchMsg
             End If
             J = J + 1
-            If Mid(Text1.Text, J, 1) = CStr(Chr(13)) Then
+            If Mid(Text1.Text, J, 1) = Chr(13) Then
                 I = I + 1
             End If
         Loop
@@ -236,7 +236,7 @@ FindMsg:
                 Exit Do
             End If
             J = J + 1
-            If Mid(Text1.Text, J, 1) = CStr(Chr(13)) Then
+            If Mid(Text1.Text, J, 1) = Chr(13) Then
                 I = I + 1
             End If
         Loop

@@ -667,9 +667,9 @@ L0:
 			' throughout as the sign that a box is attached.
 			GetPort(tS - 1).BaudRate = 38400
 			GetPort(tS - 1).RtsEnable = True
-			GetPort(tS - 1).Handshake = (IO.Ports.Handshake.RequestToSend)
+			GetPort(tS - 1).Handshake = IO.Ports.Handshake.RequestToSend
 			GetPort(tS - 1).DtrEnable = False
-			GetPort(tS - 1).Encoding = System.Text.ASCIIEncoding.Default
+			GetPort(tS - 1).Encoding = System.Text.Encoding.Default
 			GetPort(tS - 1).Open()
 			GetPort(tS - 1).DiscardInBuffer()
 		Next tS
