@@ -35,25 +35,25 @@ Friend Class fConfigure
 		End If
 		
         SaveData()
-		sendsettings = True
+		SendSettings = True
 	End Sub
 	
 	Private Sub cExtendedWakeup_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cExtendedWakeup.CheckStateChanged
         ExtendedWakeup = CBool(cExtendedWakeup.CheckState)
 		
         SaveData()
-		sendsettings = True
+		SendSettings = True
 	End Sub
 	
 	Private Sub cLin20_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cLin20.CheckStateChanged
         LIN20 = CBool(cLin20.CheckState)
 		
         SaveData()
-		sendsettings = True
+		SendSettings = True
 	End Sub
 	
 	''' <summary>
-	''' The stop-on-error options and cRep2 only save. They never set sendsettings, unlike the
+	''' The stop-on-error options and cRep2 only save. They never set SendSettings, unlike the
 	''' wakeup, LIN20, slave, baud and fast repeat settings.
 	''' </summary>
 	Private Sub cMismatchErr_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cMismatchErr.CheckStateChanged
@@ -99,13 +99,13 @@ Friend Class fConfigure
 		Else
 			SlaveMode = False
 		End If
-		sendsettings = True
+		SendSettings = True
 		SaveData()
 	End Sub
 	
 	''' <summary>
 	''' Setting CheckState or Text here raises the matching Changed handlers whenever the value
-	''' differs from the designer default, so loading can call SaveData and set sendsettings.
+	''' differs from the designer default, so loading can call SaveData and set SendSettings.
 	''' </summary>
 	Private Sub fConfigure_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		
@@ -193,7 +193,7 @@ Friend Class fConfigure
 		Else
 			WakeupMode = False
 		End If
-		sendsettings = True
+		SendSettings = True
 		SaveData()
 	End Sub
 	
@@ -212,7 +212,7 @@ Friend Class fConfigure
             Else
                 tBaud.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 255, 255))
                 SaveData()
-                sendsettings = True
+                SendSettings = True
             End If
         Catch
             tBaud.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
@@ -231,7 +231,7 @@ Friend Class fConfigure
             Else
                 tFastRepeat.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 255, 255))
                 SaveData()
-                sendsettings = True
+                SendSettings = True
             End If
         Catch
             tFastRepeat.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))

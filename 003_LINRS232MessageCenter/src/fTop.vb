@@ -135,8 +135,8 @@ L0:
 			MsgBox("Illegal selected node!")
 		Else
 			Dim Ans As MsgBoxResult
-			dim Dum as Short
-			dim Dum2 as Short
+			Dim Dum As Short
+			Dim Dum2 As Short
 			Ans = MsgBox("Are you sure you want to delete node" & Str(SelectedNode) & " (COM" & VB6.Format(PortNum(SelectedNode - 1), "#0") & ")?", MsgBoxStyle.YesNoCancel, "Confirm Delete Message")
 			If Ans <> MsgBoxResult.Yes Then Exit Sub
 			' Shifts the later port numbers and ports down one place to close the gap, then saves
