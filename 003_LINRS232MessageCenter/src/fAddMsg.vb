@@ -60,12 +60,12 @@ Friend Class fAddMsg
 		
         If Valid Then
 			If Number_of_Messages > 0 Then
-				On Error GoTo L5
+				On Error GoTo MsgReadError
 				FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Input)
 			End If
-			On Error GoTo L6
+			On Error GoTo TmpWriteError
 			FileOpen(3, My.Application.Info.DirectoryPath & "\LIN.TMP", OpenMode.Output)
-			On Error GoTo L7
+			On Error GoTo CopyError
 			If Selected_Message > 1 And Number_of_Messages >= 1 Then
 				For Msg = 1 To Selected_Message - 1
 					Input(1, buffer)
@@ -89,9 +89,9 @@ Friend Class fAddMsg
 			
 			' LIN.MSG is opened for output only after LIN.TMP is complete, so a failure before
 			' this point leaves LIN.MSG as it was.
-			On Error GoTo L1
+			On Error GoTo TmpReadError
 			FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.TMP", OpenMode.Input)
-			On Error GoTo L2
+			On Error GoTo MsgWriteError
 			FileOpen(3, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Output)
 			Do While Not EOF(1)
 				Input(1, buffer)
@@ -99,7 +99,7 @@ Friend Class fAddMsg
 			Loop 
 			
 			FileClose(3)
-			On Error GoTo L1
+			On Error GoTo TmpReadError
 			FileClose(1)
 			On Error Resume Next
 			
@@ -114,30 +114,30 @@ Friend Class fAddMsg
 		End If
 		Exit Sub
 
-L1:
+TmpReadError:
 		MsgBox(My.Application.Info.DirectoryPath & "\LIN.TMP could not be opened for input.")
 		Exit Sub
-L2:
+MsgWriteError:
 		MsgBox("Error writing to " & My.Application.Info.DirectoryPath & "\LIN.MSG!")
 		' Each close has its own handler, so a failed close of file 3 still lets file 1 be closed.
-		On Error GoTo L3
+		On Error GoTo CloseInput
 		FileClose(3)
-L3:
-		On Error GoTo L4
+CloseInput:
+		On Error GoTo Closed
 		FileClose(1)
-L4:
+Closed:
 		Exit Sub
-L5:
+MsgReadError:
 		MsgBox("Could not open file " & My.Application.Info.DirectoryPath & "\LIN.MSG for reading.")
 		Exit Sub
-L6:
+TmpWriteError:
 		' File 1 is open only when there were entries to read.
 		If Number_of_Messages > 0 Then
 			FileClose(1)
 		End If
 		MsgBox("Could not open file " & My.Application.Info.DirectoryPath & "\LIN.TMP for writing.")
 		Exit Sub
-L7:
+CopyError:
 		MsgBox("File error modifying " & My.Application.Info.DirectoryPath & "\LIN.MSG.")
 		On Error Resume Next
 		FileClose(1)
@@ -159,7 +159,7 @@ L7:
 		MsgIndex = 0
 		Message = ""
 		If Selected_Message <= Number_of_Messages Then
-			On Error GoTo L1
+			On Error GoTo ReadError
 			FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Input)
 			' Reads entries 1 to Selected_Message; buffer ends holding the selected entry, or ""
 			' when Selected_Message is below 1.
@@ -177,7 +177,7 @@ L7:
 			
 		End If
 		Exit Sub
-L1:
+ReadError:
 		On Error Resume Next
 		MsgBox("Error reading " & My.Application.Info.DirectoryPath & "\LIN.MSG!")
 		FileClose(1)

@@ -70,12 +70,12 @@ ErrOpen:
         Exit Sub
 ErrWrit:
         MsgBox("Error writing to " & My.Application.Info.DirectoryPath & "\LIN.TMP!")
-        On Error GoTo E2
+        On Error GoTo TmpCloseOutput
         FileClose(1)
-E2:
-        On Error GoTo E3
+TmpCloseOutput:
+        On Error GoTo TmpClosed
         FileClose(3)
-E3:
+TmpClosed:
         On Error Resume Next
         Exit Sub
 ErrReadTmp:
@@ -83,12 +83,12 @@ ErrReadTmp:
         Exit Sub
 ErrWritMsg:
         MsgBox("Error writing to " & My.Application.Info.DirectoryPath & "\LIN.MSG!")
-        On Error GoTo E6
+        On Error GoTo MsgCloseOutput
         FileClose(1)
-E6:
-        On Error GoTo E7
+MsgCloseOutput:
+        On Error GoTo MsgClosed
         FileClose(3)
-E7:
+MsgClosed:
         On Error Resume Next
     End Sub
 

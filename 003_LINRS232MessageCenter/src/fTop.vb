@@ -75,10 +75,10 @@ Partial Friend Class fTop
 
 	Private Sub bStartLogging_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles bStartLogging.Click
 		If logging = False Then
-			On Error GoTo L1
+			On Error GoTo Cancelled
 			CDSave.Title = "Select Log File to Save As"
-			If CDSave.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then GoTo L1
-			On Error GoTo L0
+			If CDSave.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then GoTo Cancelled
+			On Error GoTo OpenError
 			' Reset here because the size is counted per log file.
 			logfilesize = 0
 			FileOpen(2, CDSave.FileName, OpenMode.Output)
@@ -87,12 +87,12 @@ Partial Friend Class fTop
 			MsgBox("Logging has already been started using log file " & CDSave.FileName, MsgBoxStyle.Information, "Notice")
 		End If
 		Exit Sub
-L0:
+OpenError:
 		On Error Resume Next
 		MsgBox("Could not open " & CDSave.FileName & " for writing!", MsgBoxStyle.Critical, "Error")
 		CDSave.FileName = ""
 		Exit Sub
-L1:
+Cancelled:
 		On Error Resume Next
 		MsgBox("Logging cancelled.")
 	End Sub
@@ -101,12 +101,12 @@ L1:
 		If logging = False Then
 			MsgBox("Logging has not been started yet!", MsgBoxStyle.Exclamation, "Error")
 		Else
-			On Error GoTo L0
+			On Error GoTo CloseError
 			FileClose(2)
 			logging = False
 			MsgBox("Log file size " & VB6.Format(logfilesize, "#0") & " saved to " & CDSave.FileName, MsgBoxStyle.Information, "Log File Saved")
 			Exit Sub
-L0:
+CloseError:
 			On Error Resume Next
 			MsgBox("Could not close " & CDSave.FileName, MsgBoxStyle.Critical, "Error")
 		End If
@@ -197,11 +197,11 @@ L0:
 				Exit Sub
 			Else
 
-				On Error GoTo L0
+				On Error GoTo ReadError
 				FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Input)
-				On Error GoTo L1
+				On Error GoTo NoSuchMessage
 				' The selected message is the Nth entry of LIN.MSG. Reading past the end of the
-				' file lands at L1.
+				' file lands at NoSuchMessage.
 				For tS1 = 1 To Selected_Message
 					Input(1, Temps)
 				Next tS1
@@ -237,9 +237,9 @@ L0:
 				' message on its own stamp.
 				If Selected_Message > 1 And Repeat2 = True Then
 
-					On Error GoTo L0
+					On Error GoTo ReadError
 					FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Input)
-					On Error GoTo L1
+					On Error GoTo NoSuchMessage
 					For tS1 = 1 To Selected_Message - 1
 						Input(1, Temps)
 					Next tS1
@@ -276,14 +276,14 @@ L0:
 			bRepeat.Enabled = True
 		End If
 		Exit Sub
-L0:
+ReadError:
 		On Error Resume Next
 		MsgBox("Error reading " & My.Application.Info.DirectoryPath & "\LIN.MSG!")
 		FileClose(1)
 		bSendMsg.Enabled = True
 		bRepeat.Enabled = True
 		Exit Sub
-L1:
+NoSuchMessage:
 		On Error Resume Next
 		MsgBox("Undefined selected message!")
 		FileClose(1)
@@ -313,9 +313,9 @@ L1:
 
 		bSendMsg.Enabled = False
 
-		On Error GoTo L4
+		On Error GoTo ReadError
 		FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Input)
-		On Error GoTo L5
+		On Error GoTo NoSuchMessage
 		For tS1 = 1 To Selected_Message
 			Input(1, Temps)
 		Next tS1
@@ -338,43 +338,43 @@ L1:
 			HexToChar(Mid(Temps, tS1, 2))
 			localstr = localstr & Chr(HexNum)
 		Next tS1
-		On Error GoTo L3
+		On Error GoTo PortError
 		If GetPort(SelectedNode - 1).CtsHolding Then
-			GoTo L0
+			GoTo Send
 		Else
-			GoTo L1
+			GoTo WaitForBox
 		End If
-L0:
+Send:
 		Add_Text(PortNum(SelectedNode - 1), "TX: Message " & Temps)
 		Send_Message(SelectedNode - 1, tS, localstr)
-		GoTo L2
-L1:
+		GoTo Done
+WaitForBox:
 		TimeStamp = HundredMsec
 		System.Windows.Forms.Application.DoEvents()
 		Do While (Elapsed(TimeStamp) < 20)
 			If GetPort(SelectedNode - 1).CtsHolding Then
-				GoTo L0
+				GoTo Send
 			Else
 				System.Windows.Forms.Application.DoEvents()
 			End If
 		Loop
 
 		Add_Text(PortNum(SelectedNode - 1), "LIN Box is not connected!")
-L2:
+Done:
 		bSendMsg.Enabled = True
 		Exit Sub
-L3:
+PortError:
 		On Error Resume Next
 		Add_Text(PortNum(SelectedNode - 1), "Trouble accessing COM port")
 		bSendMsg.Enabled = True
 		Exit Sub
-L4:
+ReadError:
 		On Error Resume Next
 		MsgBox("Error reading " & My.Application.Info.DirectoryPath & "\LIN.MSG!")
 		FileClose(1)
 		bSendMsg.Enabled = True
 		Exit Sub
-L5:
+NoSuchMessage:
 		On Error Resume Next
 		MsgBox("Undefined selected message!")
 		FileClose(1)
@@ -398,36 +398,36 @@ L5:
 			MsgBox("Illegal selected node!")
 			Exit Sub
 		End If
-		On Error GoTo L3
+		On Error GoTo PortError
 		If Quit = True Then
 			On Error Resume Next
 			Exit Sub
 		End If
 		If GetPort(SelectedNode - 1).CtsHolding Then
-			GoTo L0
+			GoTo Send
 		Else
-			GoTo L1
+			GoTo WaitForBox
 		End If
-L0:
+Send:
 		Add_Text(PortNum(SelectedNode - 1), "TX: Wakeup Signal")
 		Send_Message(SelectedNode - 1, SEND_WAKEUP_SIGNAL, "")
-		GoTo L2
-L1:
+		GoTo Done
+WaitForBox:
 		TimeStamp = HundredMsec
 		System.Windows.Forms.Application.DoEvents()
 		Do While (Elapsed(TimeStamp) < 20)
 			If GetPort(SelectedNode - 1).CtsHolding Then
-				GoTo L0
+				GoTo Send
 			Else
 				System.Windows.Forms.Application.DoEvents()
 			End If
 		Loop
 
 		Add_Text(PortNum(SelectedNode - 1), "LIN Box is not connected!")
-L2:
+Done:
 		On Error Resume Next
 		Exit Sub
-L3:
+PortError:
 		On Error Resume Next
 		Add_Text(PortNum(SelectedNode - 1), "Trouble accessing COM port")
 	End Sub
@@ -443,7 +443,7 @@ L3:
 				pos = pos + 1
 				If Mid(tNodeList.Text, pos, 1) = Chr(13) Then lline = lline + 1
 			Else
-				GoTo L0
+				GoTo NotFound
 			End If
 		Loop
 		tNodeList.SelectionStart = pos
@@ -457,7 +457,7 @@ L3:
 		Loop
 		tNodeList.SelectionLength = pos - tNodeList.SelectionStart
 		Exit Sub
-L0:
+NotFound:
 		On Error Resume Next
 		SelectedNode = 1
 
@@ -474,7 +474,7 @@ L0:
 			MsgBox("Illegal selected node!")
 			Exit Sub
 		End If
-		On Error GoTo L3
+		On Error GoTo PortError
 		' Returns without a message while Waiting is set.
 		If Waiting = True Then
 			On Error Resume Next
@@ -486,11 +486,11 @@ L0:
 		End If
 		Add_Text(PortNum(SelectedNode - 1), "TX: Clear Receive Buffer")
 		If GetPort(SelectedNode - 1).CtsHolding Then
-			GoTo L0
+			GoTo Send
 		Else
-			GoTo L1
+			GoTo WaitForBox
 		End If
-L0:
+Send:
 		' Send_Message pumps events, so the flag is raised before the send and the stamp is
 		' renewed once the send has finished.
 		ClearBufferOccurred(SelectedNode - 1) = True
@@ -498,23 +498,23 @@ L0:
 		Send_Message(SelectedNode - 1, CLEAR_RECEIVE_BUFFER, "")
 		ClearBufferOccurred(SelectedNode - 1) = True
 		ClearBufferTimestamp(SelectedNode - 1) = HundredMsec
-		GoTo L2
-L1:
+		GoTo Done
+WaitForBox:
 		TimeStamp = HundredMsec
 		System.Windows.Forms.Application.DoEvents()
 		Do While (Elapsed(TimeStamp) < 20)
 			If GetPort(SelectedNode - 1).CtsHolding Then
-				GoTo L0
+				GoTo Send
 			Else
 				System.Windows.Forms.Application.DoEvents()
 			End If
 		Loop
 
 		Add_Text(PortNum(SelectedNode - 1), "LIN Box is not connected!")
-L2:
+Done:
 		On Error Resume Next
 		Exit Sub
-L3:
+PortError:
 		On Error Resume Next
 		Add_Text(PortNum(SelectedNode - 1), "Error accessing COM port.")
 	End Sub
@@ -575,12 +575,12 @@ L3:
 
 		tTerminalWindow.Text = ""
 		SeekPorts()
-		On Error GoTo L11
+		On Error GoTo NoConfig
 		' LIN.CFG is read in a fixed order: selected node, selected message, baud rate, five
 		' flags, port count, port numbers, then six more flags and the fast repeat interval. New
 		' fields must be added at the end.
 		FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.CFG", OpenMode.Input)
-		On Error GoTo L13
+		On Error GoTo BadConfig
 		Input(1, sStr)
 		SelectedNode = Val(sStr)
 		Input(1, sStr)
@@ -606,8 +606,8 @@ L3:
 			PortNum(tS - 1) = Val(sStr)
 		Next tS
 		' A file that ends after the port list is accepted without a message, and the later
-		' settings keep the defaults set above. Bad data earlier in the file goes to L13.
-		On Error GoTo L12
+		' settings keep the defaults set above. Bad data earlier in the file goes to BadConfig.
+		On Error GoTo ConfigEnded
 		Input(1, sStr)
 		If Val(sStr) >= 1 Then MismatchError = True Else MismatchError = False
 		Input(1, sStr)
@@ -636,7 +636,7 @@ L3:
 
 		FileClose(1)
 		SendSettings = True
-L0:
+ConfigDone:
 		On Error Resume Next
 
 
@@ -644,7 +644,7 @@ L0:
 		SelectedNode = 1
 		tNodeList.Text = ""
 
-		On Error GoTo L10
+		On Error GoTo PortError
 		For tS = 1 To 16
 			If GetPort(tS - 1).IsOpen = True Then
 				GetPort(tS - 1).Close()
@@ -674,19 +674,19 @@ L0:
 			GetPort(tS - 1).DiscardInBuffer()
 		Next tS
 		Select_Node()
-L1:
+QueryBoxes:
 
 		' Each box is asked for its revision and then its status. Each step waits up
 		' to 30 ticks for Ack_Received to match. The main loop jumps back here when SendQuery is
 		' set.
 		For tS = 1 To Number_of_Ports
-			On Error GoTo L10
+			On Error GoTo PortError
 			If GetPort(tS - 1).CtsHolding Then
-				GoTo L2
+				GoTo QueryBox
 			Else
-				GoTo L3
+				GoTo WaitForBox
 			End If
-L2:
+QueryBox:
 			System.Windows.Forms.Application.DoEvents()
 			System.Windows.Forms.Application.DoEvents()
 			System.Windows.Forms.Application.DoEvents()
@@ -694,7 +694,7 @@ L2:
 			System.Windows.Forms.Application.DoEvents()
 			Ack_Received = 0
 			Add_Text(PortNum(tS - 1), "TX: Query Revision")
-			On Error GoTo L10
+			On Error GoTo PortError
 			Send_Message(tS - 1, QUERY_REVISION, "")
 			TimeStamp = HundredMsec
 			Do While (Ack_Received <> QUERY_REVISION And Quit = False And Elapsed(TimeStamp) < 30)
@@ -709,7 +709,7 @@ L2:
 				RecvBackgroundTask()
 			Loop
 			Continue For
-L3:
+WaitForBox:
 
 			TimeStamp = HundredMsec
 			System.Windows.Forms.Application.DoEvents()
@@ -717,7 +717,7 @@ L3:
 			' connected. The same wait is used by every send button.
 			Do While (Elapsed(TimeStamp) < 20)
 				If GetPort(tS - 1).CtsHolding Then
-					GoTo L2
+					GoTo QueryBox
 				Else
 					System.Windows.Forms.Application.DoEvents()
 				End If
@@ -725,7 +725,7 @@ L3:
 			Add_Text(PortNum(tS - 1), "LIN Box is not connected!")
 			SendQuery = False
 		Next tS
-L4:
+Idle:
 
 		On Error Resume Next
 		' Waits while TimeVal, set to 2 above, stays above 0, with the form hidden, while still
@@ -746,7 +746,7 @@ L4:
 			RecvBackgroundTask()
 			If SendQuery = True Then
 				SendQuery = False
-				GoTo L1
+				GoTo QueryBoxes
 			End If
 			System.Windows.Forms.Application.DoEvents()
 			' Settings are pushed to every box in this order: baud, continuous wakeup, wakeup
@@ -755,8 +755,8 @@ L4:
 				SendSettings = False
 				For tS = 1 To Number_of_Ports
 					System.Windows.Forms.Application.DoEvents()
-L5:
-					On Error GoTo L10
+SendBaudRate:
+					On Error GoTo PortError
 					If Quit = True Then GoTo itsover
 					If GetPort(tS - 1).CtsHolding Then
 						' Sent high byte first: 9600 becomes 37 and 128.
@@ -771,16 +771,16 @@ L5:
 					Else
 						Do While (Elapsed(TimeStamp) < 20)
 							If GetPort(tS - 1).CtsHolding Then
-								GoTo L5
+								GoTo SendBaudRate
 							Else
 								System.Windows.Forms.Application.DoEvents()
 							End If
 						Loop
 						Add_Text(PortNum(tS - 1), "LIN Box is not connected!")
 					End If
-L6:
+SendWakeupMode:
 					If Quit = True Then GoTo itsover
-					On Error GoTo L10
+					On Error GoTo PortError
 					If GetPort(tS - 1).CtsHolding Then
 						If WakeupMode = True Then
 							sStr = Chr(1)
@@ -799,16 +799,16 @@ L6:
 					Else
 						Do While (Elapsed(TimeStamp) < 20)
 							If GetPort(tS - 1).CtsHolding Then
-								GoTo L6
+								GoTo SendWakeupMode
 							Else
 								System.Windows.Forms.Application.DoEvents()
 							End If
 						Loop
 						Add_Text(PortNum(tS - 1), "LIN Box is not connected!")
 					End If
-L7:
+SendWakeupEnable:
 					If Quit = True Then GoTo itsover
-					On Error GoTo L10
+					On Error GoTo PortError
 					If GetPort(tS - 1).CtsHolding Then
 						If wakeupenabled = True Then
 							sStr = Chr(1)
@@ -825,7 +825,7 @@ L7:
 					Else
 						Do While (Elapsed(TimeStamp) < 20)
 							If GetPort(tS - 1).CtsHolding Then
-								GoTo L7
+								GoTo SendWakeupEnable
 							Else
 								System.Windows.Forms.Application.DoEvents()
 							End If
@@ -834,7 +834,7 @@ L7:
 					End If
 
 					If Quit = True Then GoTo itsover
-					On Error GoTo L10
+					On Error GoTo PortError
 					If GetPort(tS - 1).CtsHolding Then
 						If LIN20 = True Then
 							sStr = Chr(1)
@@ -853,7 +853,7 @@ L7:
 					Else
 						Do While (Elapsed(TimeStamp) < 20)
 							If GetPort(tS - 1).CtsHolding Then
-								GoTo L7
+								GoTo SendWakeupEnable
 							Else
 								System.Windows.Forms.Application.DoEvents()
 							End If
@@ -862,7 +862,7 @@ L7:
 					End If
 
 					If Quit = True Then GoTo itsover
-					On Error GoTo L10
+					On Error GoTo PortError
 					If GetPort(tS - 1).CtsHolding Then
 						If ExtendedWakeup = True Then
 							sStr = Chr(1)
@@ -881,7 +881,7 @@ L7:
 					Else
 						Do While (Elapsed(TimeStamp) < 20)
 							If GetPort(tS - 1).CtsHolding Then
-								GoTo L7
+								GoTo SendWakeupEnable
 							Else
 								System.Windows.Forms.Application.DoEvents()
 							End If
@@ -890,7 +890,7 @@ L7:
 					End If
 
 					If Quit = True Then GoTo itsover
-					On Error GoTo L10
+					On Error GoTo PortError
 					If GetPort(tS - 1).CtsHolding Then
 						' The mode byte has the opposite sense to the other flags: 0 selects
 						' slave/listener mode and 1 selects master mode.
@@ -911,7 +911,7 @@ L7:
 					Else
 						Do While (Elapsed(TimeStamp) < 20)
 							If GetPort(tS - 1).CtsHolding Then
-								GoTo L7
+								GoTo SendWakeupEnable
 							Else
 								System.Windows.Forms.Application.DoEvents()
 							End If
@@ -919,7 +919,7 @@ L7:
 						Add_Text(PortNum(tS - 1), "LIN Box is not connected!")
 					End If
 
-					On Error GoTo L10
+					On Error GoTo PortError
 					If Quit = True Then GoTo itsover
 					If GetPort(tS - 1).CtsHolding Then
 						sStr = Chr(Int(FastRepeatInterval / 256)) & Chr(FastRepeatInterval And &HFFS)
@@ -933,7 +933,7 @@ L7:
 					Else
 						Do While (Elapsed(TimeStamp) < 20)
 							If GetPort(tS - 1).CtsHolding Then
-								GoTo L5
+								GoTo SendBaudRate
 							Else
 								System.Windows.Forms.Application.DoEvents()
 							End If
@@ -947,30 +947,30 @@ itsover:
 		On Error Resume Next
 		End
 
-' Any port error stops both the query and the settings pass and goes back to the idle loop at L4.
-L10:
+' Any port error stops both the query and the settings pass and goes back to the idle loop.
+PortError:
 		On Error Resume Next
 		Add_Text(PortNum(tS - 1), "Trouble accessing COM port.")
 		SendQuery = False
 		SendSettings = False
-		GoTo L4
-L11:
+		GoTo Idle
+NoConfig:
 		On Error Resume Next
 		Selected_Message = 1
 		Loaded = True
-		GoTo L0
-L12:
+		GoTo ConfigDone
+ConfigEnded:
 		On Error Resume Next
 		FileClose(1)
 		Loaded = True
-		GoTo L0
-L13:
+		GoTo ConfigDone
+BadConfig:
 		On Error Resume Next
 		FileClose(1)
 		MsgBox("Bad data found in file " & My.Application.Info.DirectoryPath & "\LIN.CFG.")
 		Selected_Message = 1
 		Loaded = True
-		GoTo L0
+		GoTo ConfigDone
     End Sub
 
     Private Sub fTop_Resize(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Resize
@@ -997,7 +997,7 @@ L13:
         Dim temps, rs As String
         Dim i, u, uu As Short
 
-        On Error GoTo L0
+        On Error GoTo PortError
 
         ' HundredMsec is a Short that counts ticks. At &H7FFF it restarts at 0, and the repeat and
         ' time stamps are zeroed with it so they never lie ahead of the counter.
@@ -1119,7 +1119,7 @@ L13:
 
         On Error Resume Next
         Exit Sub
-L0:
+PortError:
         On Error Resume Next
         Add_Text(PortNum(SelectedNode - 1), "Trouble accessing COM port.")
     End Sub
@@ -1167,7 +1167,7 @@ L0:
         Dim ck As Short
 
         In_Message_Send = True
-        On Error GoTo L0
+        On Error GoTo PortError
         ck = 0
         For i = 1 To Len(SendHeader)
             ck = ck + Asc(Mid(SendHeader, i, 1))
@@ -1223,7 +1223,7 @@ L0:
         In_Message_Send = False
         On Error Resume Next
         Exit Sub
-L0:
+PortError:
 
         On Error Resume Next
         In_Message_Send = False
@@ -1263,36 +1263,36 @@ Xit:
             MsgBox("Illegal selected node!")
             Exit Sub
         End If
-        On Error GoTo L3
+        On Error GoTo PortError
         If Quit = True Then
             On Error Resume Next
             Exit Sub
         End If
         If GetPort(SelectedNode - 1).CtsHolding Then
-            GoTo L0
+            GoTo Send
         Else
-            GoTo L1
+            GoTo WaitForBox
         End If
-L0:
+Send:
         Add_Text(PortNum(SelectedNode - 1), "TX: Set Fast Repeat Mode")
         Send_Message(SelectedNode - 1, SET_FAST_REPEAT_MODE, "")
-        GoTo L2
-L1:
+        GoTo Done
+WaitForBox:
         TimeStamp = HundredMsec
         System.Windows.Forms.Application.DoEvents()
         Do While (Elapsed(TimeStamp) < 20)
             If GetPort(SelectedNode - 1).CtsHolding Then
-                GoTo L0
+                GoTo Send
             Else
                 System.Windows.Forms.Application.DoEvents()
             End If
         Loop
 
         Add_Text(PortNum(SelectedNode - 1), "LIN Box is not connected!")
-L2:
+Done:
         On Error Resume Next
         Exit Sub
-L3:
+PortError:
         On Error Resume Next
         Add_Text(PortNum(SelectedNode - 1), "Trouble accessing COM port")
     End Sub
