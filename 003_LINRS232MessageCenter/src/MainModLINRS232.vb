@@ -530,8 +530,8 @@ AcceptChar:     Call Update_Cks(i, RecvChar)
     ''' &amp;H20 gives &amp;H10. The header characters and the ID are included, but the two box
     ''' checksums are not.
     ''' </summary>
-    Public Sub Update_Cks(ByRef i As Short, ByRef val_Renamed As Short)
-        recvcks(i - 1) += val_Renamed
+    Public Sub Update_Cks(ByRef i As Short, ByRef RecvChar As Short)
+        recvcks(i - 1) += RecvChar
         If recvcks(i - 1) >= 256 Then recvcks(i - 1) -= 256
     End Sub
 

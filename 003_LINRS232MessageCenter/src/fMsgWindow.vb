@@ -16,7 +16,7 @@ Friend Class fMsgWindow
     Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
         Dim I As Short
         Dim Result As MsgBoxResult
-        Dim Tmp0 As String = ""
+        Dim Record As String = ""
         If Selected_Message < 1 Then
             MsgBox("No selected message!")
             Exit Sub
@@ -38,9 +38,9 @@ Friend Class fMsgWindow
         FileOpen(3, My.Application.Info.DirectoryPath & "\LIN.TMP", OpenMode.Output)
         I = 1
         Do While Not EOF(1)
-            Input(1, Tmp0)
+            Input(1, Record)
             If I <> Selected_Message Then
-                WriteLine(3, Tmp0)
+                WriteLine(3, Record)
             End If
             I = I + 1
         Loop
@@ -51,8 +51,8 @@ Friend Class fMsgWindow
         On Error GoTo ErrWritMsg
         FileOpen(3, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Output)
         Do While Not EOF(1)
-            Input(1, Tmp0)
-            WriteLine(3, Tmp0)
+            Input(1, Record)
+            WriteLine(3, Record)
         Loop
         FileClose(1)
         FileClose(3)
@@ -108,7 +108,7 @@ MsgClosed:
 
     Private Sub fMsgWindow_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim I As Short
-        Dim Tmp0 As String = ""
+        Dim Record As String = ""
         On Error GoTo ErrNotExit
         FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Input)
         On Error GoTo ErrReadAll
@@ -116,7 +116,7 @@ MsgClosed:
         ' records give 4, then 3.
         Number_of_Messages = 1
         Do While Not EOF(1)
-            Input(1, Tmp0)
+            Input(1, Record)
             Number_of_Messages = Number_of_Messages + 1
             ' Leaving through ErrReadAll caps the count at 1000, and only that many are listed.
             If Number_of_Messages > 1000 And Not EOF(1) Then
@@ -143,10 +143,10 @@ ErrReadAll:
         On Error GoTo ErrOpen
         FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Input)
         For I = 1 To Number_of_Messages
-            Input(1, Tmp0)
+            Input(1, Record)
             ' Each list line ends in CR LF; Text1_Click and Text2_TextChanged count the CRs to map
             ' lines to message numbers.
-            Text1.Text = Text1.Text & "Message" & Str(I) & ": " & Tmp0 & Chr(13) & Chr(10)
+            Text1.Text = Text1.Text & "Message" & Str(I) & ": " & Record & Chr(13) & Chr(10)
         Next I
         FileClose(1)
         On Error Resume Next

@@ -135,25 +135,25 @@ CloseError:
 			MsgBox("Illegal selected node!")
 		Else
 			Dim Ans As MsgBoxResult
-			Dim Dum As Short
-			Dim Dum2 As Short
+			Dim Node As Short
+			Dim ListedNode As Short
 			Ans = MsgBox("Are you sure you want to delete node" & Str(SelectedNode) & " (COM" & VB6.Format(PortNum(SelectedNode - 1), "#0") & ")?", MsgBoxStyle.YesNoCancel, "Confirm Delete Message")
 			If Ans <> MsgBoxResult.Yes Then Exit Sub
 			' Shifts the later port numbers and ports down one place to close the gap, then saves
 			' and rebuilds the numbered list so that line numbers match the indices again.
-			For Dum = SelectedNode + 1 To Number_of_Ports
-				PortNum(Dum - 2) = PortNum(Dum - 1)
-				GetPort(Dum - 1).Close()
-				GetPort(Dum - 2).Close()
-				GetPort(Dum - 2).PortName = GetPort(Dum - 1).PortName
-				GetPort(Dum - 2).Open()
-			Next Dum
+			For Node = SelectedNode + 1 To Number_of_Ports
+				PortNum(Node - 2) = PortNum(Node - 1)
+				GetPort(Node - 1).Close()
+				GetPort(Node - 2).Close()
+				GetPort(Node - 2).PortName = GetPort(Node - 1).PortName
+				GetPort(Node - 2).Open()
+			Next Node
 			Number_of_Ports = Number_of_Ports - 1
 			SaveData()
 			tNodeList.Text = ""
-			For Dum2 = 1 To Number_of_Ports
-				tNodeList.Text = tNodeList.Text & VB6.Format(Dum2, "#0") & ": COM" & VB6.Format(PortNum(Dum2 - 1), "#0") & vbNewLine
-			Next Dum2
+			For ListedNode = 1 To Number_of_Ports
+				tNodeList.Text = tNodeList.Text & VB6.Format(ListedNode, "#0") & ": COM" & VB6.Format(PortNum(ListedNode - 1), "#0") & vbNewLine
+			Next ListedNode
 			SelectedNode = 1
 			If Number_of_Ports > 0 Then Select_Node()
 		End If
@@ -524,19 +524,19 @@ PortError:
 	''' goodport which ones opened.
 	''' </summary>
 	Private Sub SeekPorts()
-		Dim temp As Integer
-        For temp = 0 To 255
+		Dim PortNumber As Integer
+        For PortNumber = 0 To 255
             Try
                 If GetPort(0).IsOpen Then GetPort(0).Close()
-                GetPort(0).PortName = "COM" & VB6.Format(temp, "#")
+                GetPort(0).PortName = "COM" & VB6.Format(PortNumber, "#")
                 GetPort(0).Open()
                 GetPort(0).Close()
-                goodport(temp) = True
+                goodport(PortNumber) = True
             Catch
-                goodport(temp) = False
+                goodport(PortNumber) = False
 
             End Try
-        Next temp
+        Next PortNumber
 		
 
 	End Sub
