@@ -128,7 +128,7 @@ WriteError:
         If in_background Then Exit Sub
         in_background = True
 
-        On Error GoTo FileOpenError
+        On Error GoTo PortError
         For i = 1 To Number_of_Ports
             ' A port that is not open, such as one that failed to open at the start, is skipped.
             If Not GetPort(i - 1).IsOpen Then Continue For
@@ -167,7 +167,7 @@ WriteError:
         On Error Resume Next
         Exit Sub
 
-FileOpenError:
+PortError:
         On Error Resume Next
         in_background = False
         Add_Text(PortNum(i - 1), "Trouble accessing COM port.")

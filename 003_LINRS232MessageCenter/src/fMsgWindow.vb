@@ -109,7 +109,7 @@ MsgClosed:
     Private Sub fMsgWindow_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim I As Short
         Dim Record As String = ""
-        On Error GoTo ErrNotExit
+        On Error GoTo ErrNotExist
         FileOpen(1, My.Application.Info.DirectoryPath & "\LIN.MSG", OpenMode.Input)
         On Error GoTo ErrReadAll
         ' Counting starts at 1 and ErrReadAll subtracts 1, so the count equals the records read; 3
@@ -129,7 +129,7 @@ MsgClosed:
         GoTo ErrReadAll
 ' A file that cannot be opened means zero messages; the list and selection box keep their previous
 ' text.
-ErrNotExit:
+ErrNotExist:
         On Error Resume Next
         lMsgAvail.Text = "0"
         Number_of_Messages = 0
